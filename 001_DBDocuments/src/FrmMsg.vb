@@ -1,0 +1,70 @@
+Imports System.Resources
+Imports System.Runtime.InteropServices
+
+
+Public Partial Class FrmMsg
+    ''' <summary>
+    ''' Win32 AnimateWindow: p0 is the window handle, p1 the duration in milliseconds, p2 a
+    ''' combination of the AW_ flags below.
+    ''' </summary>
+    <DllImport("user32")> _
+    Private Shared Function AnimateWindow(ByVal p0 As IntPtr, ByVal p1 As Integer, ByVal p2 As Integer) As Boolean
+    End Function
+    
+    ''' <summary>
+    ''' Bit flags for p2; combine them with Or.
+    ''' </summary>
+    Private Const AW_HOR_POSITIVE As Integer = &H1
+    Private Const AW_HOR_NEGATIVE As Integer = &H2
+    Private Const AW_VER_POSITIVE As Integer = &H4
+    Private Const AW_VER_NEGATIVE As Integer = &H8
+    Private Const AW_CENTER As Integer = &H10
+    Private Const AW_HIDE As Integer = &H10000
+    Private Const AW_ACTIVE As Integer = &H20000
+    Private Const AW_SLIDE As Integer = &H40000
+    Private Const AW_BLEND As Integer = &H80000
+
+    Public Sub New(ByVal message As String)
+        
+        InitializeComponent()
+        ' Reading Me.Handle creates the window handle if it does not exist yet. 1000 ms gives a
+        ' one-second blend.
+        AnimateWindow(Me.Handle, 1000, AW_BLEND)
+        
+        Me.TxtWord.Text = message
+        Me.timer1.Start()
+    End Sub
+
+   
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub    
+   
+    Private Sub chkMatchCase_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        
+
+    End Sub
+    
+    Private Sub FrmCount_Load(ByVal sender As Object, ByVal e As EventArgs)
+        
+    End Sub
+    Private Function getCharsNoSpace(ByVal value As Integer) As Long
+       
+    End Function
+    Private Function getCharsWithSpace(ByVal value As Object) As Long
+        
+    End Function
+    Private Function getlines(ByVal value As Integer) As Integer
+        
+    End Function
+    Private Sub Txt_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        
+    End Sub
+    Private Sub FrmMsg_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+        
+    End Sub
+    
+    Private Sub timer1_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    
+End Class

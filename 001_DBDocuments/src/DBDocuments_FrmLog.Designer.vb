@@ -23,6 +23,10 @@ Friend Class DBDocuments_FrmLog
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
     Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
+            If Object.ReferenceEquals(resourceMan, Nothing) Then
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("DBDocuments.DBDocuments_FrmLog", GetType(DBDocuments_FrmLog).Assembly)
+                resourceMan = temp
+            End If
             Return resourceMan
         End Get
     End Property
@@ -37,6 +41,7 @@ Friend Class DBDocuments_FrmLog
             Return resourceCulture
         End Get
         Set(ByVal value As Global.System.Globalization.CultureInfo)
+            resourceCulture = value
         End Set
     End Property
     
@@ -45,7 +50,7 @@ Friend Class DBDocuments_FrmLog
     '''</summary>
     Friend Shared ReadOnly Property resource_Image() As System.Drawing.Bitmap
         Get
-            Return Nothing
+            Return CType(ResourceManager.GetObject("resource_Image", resourceCulture), System.Drawing.Bitmap)
         End Get
     End Property
     
@@ -54,7 +59,7 @@ Friend Class DBDocuments_FrmLog
     '''</summary>
     Friend Shared ReadOnly Property resource_Image1() As System.Drawing.Bitmap
         Get
-            Return Nothing
+            Return CType(ResourceManager.GetObject("resource_Image1", resourceCulture), System.Drawing.Bitmap)
         End Get
     End Property
     
@@ -63,7 +68,7 @@ Friend Class DBDocuments_FrmLog
     '''</summary>
     Friend Shared ReadOnly Property ToolTipTitleItem2_Image() As System.Drawing.Bitmap
         Get
-            Return Nothing
+            Return CType(ResourceManager.GetObject("ToolTipTitleItem2_Image", resourceCulture), System.Drawing.Bitmap)
         End Get
     End Property
     
@@ -72,7 +77,7 @@ Friend Class DBDocuments_FrmLog
     '''</summary>
     Friend Shared ReadOnly Property ToolTipTitleItem4_Image() As System.Drawing.Bitmap
         Get
-            Return Nothing
+            Return CType(ResourceManager.GetObject("ToolTipTitleItem4_Image", resourceCulture), System.Drawing.Bitmap)
         End Get
     End Property
 End Class

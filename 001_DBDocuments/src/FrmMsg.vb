@@ -44,26 +44,43 @@ Public Partial Class FrmMsg
 
     End Sub
     
+    ''' <summary>
+    ''' Shows the counts of the counted text (ModDBDoc.str) under the message.
+    ''' </summary>
     Private Sub FrmCount_Load(ByVal sender As Object, ByVal e As EventArgs)
-        
+        Dim text As String = If(str, "")
+        Me.label1.Text = "字符: " & getCharsNoSpace(text.Length) & "   含空格: " & getCharsWithSpace(text) & "   行数: " & getlines(text.Length)
     End Sub
+    ''' <summary>
+    ''' Characters other than white space among the first value characters of str.
+    ''' </summary>
     Private Function getCharsNoSpace(ByVal value As Integer) As Long
-       
+        Dim count As Long = 0
+        For i As Integer = 0 To value - 1
+            If Not Char.IsWhiteSpace(str(i)) Then count += 1
+        Next
+        Return count
     End Function
     Private Function getCharsWithSpace(ByVal value As Object) As Long
-        
+        Return CStr(value).Replace(vbCr, "").Replace(vbLf, "").Length
     End Function
+    ''' <summary>
+    ''' Lines among the first value characters of str.
+    ''' </summary>
     Private Function getlines(ByVal value As Integer) As Integer
-        
+        If value = 0 Then Return 0
+        Return str.Substring(0, value).Split(ChrW(10)).Length
     End Function
     Private Sub Txt_EditValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         
     End Sub
     Private Sub FrmMsg_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
-        
+        Me.timer1.Stop()
+        AnimateWindow(Me.Handle, 500, AW_BLEND Or AW_HIDE)
     End Sub
     
     Private Sub timer1_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        Me.Close()
     End Sub
 
     

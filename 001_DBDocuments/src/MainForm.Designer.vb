@@ -4,13 +4,293 @@ Partial Class MainForm
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.RibbonControl = New DevExpress.XtraBars.Ribbon.RibbonControl()
+        Me.ribbonPage1 = New DevExpress.XtraBars.Ribbon.RibbonPage()
+        Me.EditRibbonPage = New DevExpress.XtraBars.Ribbon.RibbonPage()
+        Me.ribbonPage2 = New DevExpress.XtraBars.Ribbon.RibbonPage()
+        Me.HelpRibbonPage = New DevExpress.XtraBars.Ribbon.RibbonPage()
+        Me.RibbonPageGroup1 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.RibbonPageGroup2 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.RibbonPageGroup3 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.ribbonPageGroup5 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.RibbonGroupTheme = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.RibbonGroupStyle = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.RibbonPageGroup4 = New DevExpress.XtraBars.Ribbon.RibbonPageGroup()
+        Me.BtnSave = New DevExpress.XtraRichEdit.UI.FileSaveItem()
+        Me.BtnSavetoDB = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnImport = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnRTF = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnClearDoc = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnOptimize = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnRecords = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnLog = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnWords = New DevExpress.XtraBars.BarButtonItem()
+        Me.ProgressBar = New DevExpress.XtraBars.BarEditItem()
+        Me.rIProgressBar = New DevExpress.XtraEditors.Repository.RepositoryItemProgressBar()
+        Me.CheckSpellingItem1 = New DevExpress.XtraRichEdit.UI.CheckSpellingItem()
+        Me.barSound = New DevExpress.XtraBars.BarEditItem()
+        Me.repositoryItemCheckEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemCheckEdit()
+        Me.barEditItem4 = New DevExpress.XtraBars.BarEditItem()
+        Me.repositoryItemTrackBar1 = New DevExpress.XtraEditors.Repository.RepositoryItemTrackBar()
+        Me.barCheckItem1 = New DevExpress.XtraBars.BarCheckItem()
+        Me.rgbISkins = New DevExpress.XtraBars.RibbonGalleryBarItem()
+        Me.CbRibbonStyle = New DevExpress.XtraBars.BarEditItem()
+        Me.rIcbRibbonStyle = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
+        Me.CbDocView = New DevExpress.XtraBars.BarEditItem()
+        Me.rIcbDocStyle = New DevExpress.XtraEditors.Repository.RepositoryItemComboBox()
+        Me.BtnHelpContents = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnHelpIndex = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnHelpSearch = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnReadme = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnWeb = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnEmail = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnLicense = New DevExpress.XtraBars.BarButtonItem()
+        Me.BtnAbout = New DevExpress.XtraBars.BarButtonItem()
+        Me.RibbonStatusBar = New DevExpress.XtraBars.Ribbon.RibbonStatusBar()
+        Me.SelStatus = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelTitle = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelType = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelWord = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelChar = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelCount = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelLine = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelRow = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelDocNumber = New DevExpress.XtraBars.BarStaticItem()
+        Me.SelDate = New DevExpress.XtraBars.BarStaticItem()
+        Me.splitContainerControl1 = New DevExpress.XtraEditors.SplitContainerControl()
+        Me.treeView1 = New System.Windows.Forms.TreeView()
+        Me.contextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.新建书籍ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.新建分卷ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.新建章节ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.重命名ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.删除ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.删除分卷ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.删除章节ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.刷新ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.xtraTabControl1 = New DevExpress.XtraTab.XtraTabControl()
+        Me.xtraTabPage1 = New DevExpress.XtraTab.XtraTabPage()
+        Me.RTB = New DevExpress.XtraRichEdit.RichEditControl()
+        Me.OpenDoc = New System.Windows.Forms.OpenFileDialog()
+        Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
+        Me.TmrDateTime = New System.Windows.Forms.Timer(Me.components)
+        Me.SuspendLayout()
+        '
+        'RibbonControl
+        '
+        Me.RibbonControl.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BtnSave, Me.BtnSavetoDB, Me.BtnImport, Me.BtnRTF, Me.BtnClearDoc, Me.BtnOptimize, Me.BtnRecords, Me.BtnLog, Me.BtnWords, Me.ProgressBar, Me.CheckSpellingItem1, Me.barSound, Me.barEditItem4, Me.barCheckItem1, Me.rgbISkins, Me.CbRibbonStyle, Me.CbDocView, Me.BtnHelpContents, Me.BtnHelpIndex, Me.BtnHelpSearch, Me.BtnReadme, Me.BtnWeb, Me.BtnEmail, Me.BtnLicense, Me.BtnAbout, Me.SelStatus, Me.SelTitle, Me.SelType, Me.SelWord, Me.SelChar, Me.SelCount, Me.SelLine, Me.SelRow, Me.SelDocNumber, Me.SelDate})
+        Me.RibbonControl.Name = "RibbonControl"
+        Me.RibbonControl.Pages.AddRange(New System.Windows.Forms.TabPage() {Me.ribbonPage1, Me.EditRibbonPage, Me.ribbonPage2, Me.HelpRibbonPage})
+        AddHandler Me.RibbonControl.HighlightedLinkChanged, AddressOf Me.RibbonLinkChanged
+        '
+        'Ribbon items
+        '
+        Me.BtnSave.Caption = "保存"
+        AddHandler Me.BtnSave.ItemClick, AddressOf Me.BtnSave_ItemClick
+        Me.BtnSavetoDB.Caption = "保存到数据库"
+        AddHandler Me.BtnSavetoDB.ItemClick, AddressOf Me.BtnSavetoDB_ItemClick
+        Me.BtnImport.Caption = "导入"
+        AddHandler Me.BtnImport.ItemClick, AddressOf Me.BtnImport_ItemClick
+        Me.BtnRTF.Caption = "导出RTF"
+        AddHandler Me.BtnRTF.ItemClick, AddressOf Me.BtnRTF_ItemClick
+        Me.BtnClearDoc.Caption = "清空"
+        AddHandler Me.BtnClearDoc.ItemClick, AddressOf Me.BtnClearDoc_ItemClick
+        Me.BtnOptimize.Caption = "压缩数据库"
+        AddHandler Me.BtnOptimize.ItemClick, AddressOf Me.BtnOptimize_ItemClick
+        Me.ProgressBar.Caption = "进度"
+        Me.ProgressBar.Edit = Me.rIProgressBar
+        Me.ProgressBar.EditValue = 0
+        Me.ProgressBar.Width = 100
+        Me.BtnRecords.Caption = "文档数"
+        AddHandler Me.BtnRecords.ItemClick, AddressOf Me.BtnRecords_ItemClick
+        Me.BtnLog.Caption = "日志"
+        AddHandler Me.BtnLog.ItemClick, AddressOf Me.BtnLog_ItemClick
+        Me.BtnWords.Caption = "字数统计"
+        AddHandler Me.BtnWords.ItemClick, AddressOf Me.BtnWords_ItemClick
+        Me.CheckSpellingItem1.Caption = "拼写检查"
+        Me.barSound.Caption = "打字音效"
+        Me.barSound.Edit = Me.repositoryItemCheckEdit1
+        Me.barSound.EditValue = False
+        AddHandler Me.barSound.EditValueChanged, AddressOf Me.barSound_EditValueChanged
+        Me.barEditItem4.Caption = "音量"
+        Me.repositoryItemTrackBar1.Maximum = 100
+        Me.barEditItem4.Edit = Me.repositoryItemTrackBar1
+        Me.barEditItem4.EditValue = 50
+        Me.barEditItem4.Width = 100
+        AddHandler Me.barEditItem4.EditValueChanged, AddressOf Me.barEditItem4_EditValueChanged
+        Me.barCheckItem1.Caption = "全屏"
+        AddHandler Me.barCheckItem1.CheckedChanged, AddressOf Me.barCheckItem1_CheckedChanged
+        Me.rgbISkins.Caption = "皮肤"
+        AddHandler Me.rgbISkins.GalleryItemClick, AddressOf Me.rgbiSkins_GalleryItemClick
+        Me.rIcbRibbonStyle.Items.AddRange(New Object() {"Default", "Office2007", "Office2010", "MacOffice"})
+        Me.CbRibbonStyle.Caption = "功能区样式"
+        Me.CbRibbonStyle.Edit = Me.rIcbRibbonStyle
+        Me.CbRibbonStyle.Width = 100
+        AddHandler Me.CbRibbonStyle.EditValueChanged, AddressOf Me.CbRibbonStyle_EditValueChanged
+        Me.rIcbDocStyle.Items.AddRange(New Object() {"Simple", "Draft", "PrintLayout"})
+        Me.CbDocView.Caption = "视图"
+        Me.CbDocView.Edit = Me.rIcbDocStyle
+        Me.CbDocView.Width = 100
+        AddHandler Me.CbDocView.EditValueChanged, AddressOf Me.CbDocView_EditValueChanged
+        Me.BtnHelpContents.Caption = "目录"
+        AddHandler Me.BtnHelpContents.ItemClick, AddressOf Me.BtnHelpContents_ItemClick
+        Me.BtnHelpIndex.Caption = "索引"
+        AddHandler Me.BtnHelpIndex.ItemClick, AddressOf Me.BtnHelpIndex_ItemClick
+        Me.BtnHelpSearch.Caption = "搜索"
+        AddHandler Me.BtnHelpSearch.ItemClick, AddressOf Me.BtnHelpSearch_ItemClick
+        Me.BtnReadme.Caption = "自述"
+        AddHandler Me.BtnReadme.ItemClick, AddressOf Me.BtnReadme_ItemClick_1
+        Me.BtnWeb.Caption = "网站"
+        AddHandler Me.BtnWeb.ItemClick, AddressOf Me.BtnWeb_ItemClick
+        Me.BtnEmail.Caption = "邮件"
+        AddHandler Me.BtnEmail.ItemClick, AddressOf Me.BtnEmail_ItemClick
+        Me.BtnLicense.Caption = "许可"
+        AddHandler Me.BtnLicense.ItemClick, AddressOf Me.BtnLicense_ItemClick_1
+        Me.BtnAbout.Caption = "关于"
+        AddHandler Me.BtnAbout.ItemClick, AddressOf Me.BtnAbout_ItemClick
+        Me.ribbonPage1.Text = "文件"
+        Me.ribbonPage1.Groups.Add(Me.RibbonPageGroup1)
+        Me.ribbonPage1.Groups.Add(Me.RibbonPageGroup2)
+        Me.EditRibbonPage.Text = "写作"
+        Me.EditRibbonPage.Groups.Add(Me.RibbonPageGroup3)
+        Me.EditRibbonPage.Groups.Add(Me.ribbonPageGroup5)
+        Me.ribbonPage2.Text = "外观"
+        Me.ribbonPage2.Groups.Add(Me.RibbonGroupTheme)
+        Me.ribbonPage2.Groups.Add(Me.RibbonGroupStyle)
+        Me.HelpRibbonPage.Text = "帮助"
+        Me.HelpRibbonPage.Groups.Add(Me.RibbonPageGroup4)
+        Me.RibbonPageGroup1.Text = "文档"
+        Me.RibbonPageGroup1.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.BtnSave, Me.BtnSavetoDB, Me.BtnImport, Me.BtnRTF, Me.BtnClearDoc})
+        Me.RibbonPageGroup2.Text = "数据库"
+        Me.RibbonPageGroup2.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.BtnOptimize, Me.ProgressBar, Me.BtnRecords, Me.BtnLog, Me.BtnWords})
+        Me.RibbonPageGroup3.Text = "校对"
+        Me.RibbonPageGroup3.ItemLinks.Add(Me.CheckSpellingItem1)
+        Me.ribbonPageGroup5.Text = "辅助"
+        Me.ribbonPageGroup5.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.barSound, Me.barEditItem4, Me.barCheckItem1})
+        Me.RibbonGroupTheme.Text = "皮肤"
+        Me.RibbonGroupTheme.ItemLinks.Add(Me.rgbISkins)
+        Me.RibbonGroupStyle.Text = "样式"
+        Me.RibbonGroupStyle.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.CbRibbonStyle, Me.CbDocView})
+        Me.RibbonPageGroup4.Text = "帮助"
+        Me.RibbonPageGroup4.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.BtnHelpContents, Me.BtnHelpIndex, Me.BtnHelpSearch, Me.BtnReadme, Me.BtnWeb, Me.BtnEmail, Me.BtnLicense, Me.BtnAbout})
+        '
+        'RibbonStatusBar
+        '
+        Me.RibbonStatusBar.Name = "RibbonStatusBar"
+        Me.RibbonStatusBar.Ribbon = Me.RibbonControl
+        Me.RibbonStatusBar.ItemLinks.AddRange(New DevExpress.XtraBars.BarItem() {Me.SelStatus, Me.SelTitle, Me.SelType, Me.SelWord, Me.SelChar, Me.SelCount, Me.SelLine, Me.SelRow, Me.SelDocNumber, Me.SelDate})
+        Me.SelStatus.Caption = "就绪"
+        Me.SelTitle.Caption = "未打开章节"
+        Me.SelWord.Caption = "字数: 0"
+        Me.SelChar.Caption = "字符: 0"
+        Me.SelCount.Caption = "行数: 0"
+        Me.SelLine.Caption = "行: 1"
+        Me.SelRow.Caption = "列: 1"
+        '
+        'splitContainerControl1
+        '
+        Me.splitContainerControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.splitContainerControl1.Name = "splitContainerControl1"
+        Me.splitContainerControl1.Panel1.Controls.Add(Me.treeView1)
+        Me.splitContainerControl1.Panel2.Controls.Add(Me.xtraTabControl1)
+        Me.splitContainerControl1.Size = New System.Drawing.Size(1000, 600)
+        Me.splitContainerControl1.SplitterDistance = 220
+        '
+        'treeView1
+        '
+        Me.treeView1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.treeView1.HideSelection = False
+        Me.treeView1.LabelEdit = True
+        Me.treeView1.Name = "treeView1"
+        AddHandler Me.treeView1.AfterLabelEdit, AddressOf Me.treeView1_AfterLabelEdit
+        AddHandler Me.treeView1.AfterSelect, AddressOf Me.treeView1_AfterSelect
+        AddHandler Me.treeView1.NodeMouseClick, AddressOf Me.treeView1_NodeMouseClick
+        AddHandler Me.treeView1.MouseClick, AddressOf Me.treeView1_MouseClick
+        AddHandler Me.treeView1.NodeMouseDoubleClick, AddressOf Me.treeView1_NodeMouseDoubleClick
+        '
+        'contextMenuStrip1
+        '
+        Me.contextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.新建书籍ToolStripMenuItem, Me.新建分卷ToolStripMenuItem, Me.新建章节ToolStripMenuItem, Me.重命名ToolStripMenuItem, Me.删除ToolStripMenuItem, Me.删除分卷ToolStripMenuItem, Me.删除章节ToolStripMenuItem, Me.刷新ToolStripMenuItem})
+        Me.contextMenuStrip1.Name = "contextMenuStrip1"
+        Me.新建书籍ToolStripMenuItem.Text = "新建书籍"
+        AddHandler Me.新建书籍ToolStripMenuItem.Click, AddressOf Me.新建书籍ToolStripMenuItem_Click
+        Me.新建分卷ToolStripMenuItem.Text = "新建分卷"
+        AddHandler Me.新建分卷ToolStripMenuItem.Click, AddressOf Me.新建分卷ToolStripMenuItem_Click
+        Me.新建章节ToolStripMenuItem.Text = "新建章节"
+        AddHandler Me.新建章节ToolStripMenuItem.Click, AddressOf Me.新建章节ToolStripMenuItem_Click
+        Me.重命名ToolStripMenuItem.Text = "重命名"
+        AddHandler Me.重命名ToolStripMenuItem.Click, AddressOf Me.重命名ToolStripMenuItem_Click
+        Me.删除ToolStripMenuItem.Text = "删除"
+        AddHandler Me.删除ToolStripMenuItem.Click, AddressOf Me.删除ToolStripMenuItem_Click
+        Me.删除分卷ToolStripMenuItem.Text = "删除分卷"
+        AddHandler Me.删除分卷ToolStripMenuItem.Click, AddressOf Me.删除分卷ToolStripMenuItem_Click
+        Me.删除章节ToolStripMenuItem.Text = "删除章节"
+        AddHandler Me.删除章节ToolStripMenuItem.Click, AddressOf Me.删除章节ToolStripMenuItem_Click
+        Me.刷新ToolStripMenuItem.Text = "刷新"
+        AddHandler Me.刷新ToolStripMenuItem.Click, AddressOf Me.刷新ToolStripMenuItem_Click
+        '
+        'xtraTabControl1
+        '
+        Me.xtraTabControl1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.xtraTabControl1.Name = "xtraTabControl1"
+        Me.xtraTabControl1.TabPages.Add(Me.xtraTabPage1)
+        Me.xtraTabPage1.Text = "文档"
+        Me.xtraTabPage1.Controls.Add(Me.RTB)
+        '
+        'RTB
+        '
+        Me.RTB.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RTB.Name = "RTB"
+        AddHandler Me.RTB.ContentChanged, AddressOf Me.RTB_ContentChanged
+        AddHandler Me.RTB.EmptyDocumentCreated, AddressOf Me.RTB_EmptyDocumentCreated
+        AddHandler Me.RTB.Click, AddressOf Me.RTB_Click
+        AddHandler Me.RTB.KeyUp, AddressOf Me.RTB_KeyUp
+        AddHandler Me.RTB.KeyPress, AddressOf Me.RTB_KeyPress
+        '
+        'OpenDoc
+        '
+        Me.OpenDoc.Filter = "RTF (*.rtf)|*.rtf|文本 (*.txt)|*.txt"
+        '
+        'TmrDateTime
+        '
+        Me.TmrDateTime.Enabled = True
+        Me.TmrDateTime.Interval = 1000
+        AddHandler Me.TmrDateTime.Tick, AddressOf Me.TmrDateTime_Tick
+        '
+        'MainForm
+        '
+        Me.ClientSize = New System.Drawing.Size(1000, 700)
+        Me.Controls.Add(Me.splitContainerControl1)
+        Me.Controls.Add(Me.RibbonControl)
+        Me.Controls.Add(Me.RibbonStatusBar)
+        Me.HelpProvider1.HelpNamespace = "DBDocuments.chm"
+        Me.HelpProvider1.SetShowHelp(Me, True)
+        Me.KeyPreview = True
+        Me.Name = "MainForm"
+        Me.Ribbon = Me.RibbonControl
+        Me.StatusBar = Me.RibbonStatusBar
+        Me.Text = "DBDocuments"
+        AddHandler Me.Load, AddressOf Me.MainForm_Load
+        AddHandler Me.Shown, AddressOf Me.MainForm_Shown
+        AddHandler Me.FormClosing, AddressOf Me.MainForm_FormClosing
+        AddHandler Me.HelpRequested, AddressOf Me.MainForm_HelpRequested
+        Me.ResumeLayout(False)
 
     End Sub
+
+    Private BtnHelpContents As DevExpress.XtraBars.BarButtonItem
+    Private BtnHelpIndex As DevExpress.XtraBars.BarButtonItem
+    Private BtnHelpSearch As DevExpress.XtraBars.BarButtonItem
+    Private SpellChecker1 As DevExpress.XtraSpellChecker.SpellChecker
 
     Public AddSpacingAfterParagraphItem1 As DevExpress.XtraRichEdit.UI.AddSpacingAfterParagraphItem
     Public AddSpacingBeforeParagraphItem1 As DevExpress.XtraRichEdit.UI.AddSpacingBeforeParagraphItem

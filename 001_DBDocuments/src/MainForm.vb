@@ -68,7 +68,15 @@ Partial Public Class MainForm
 
 
     Private Sub AddDocument()
-
+        Using cmd As New VistaDBCommand("INSERT INTO " & DocTable & " (DocKey, DocNum, DocTitle, DocType, DocText, DocDate) VALUES (@key, @num, @title, @type, @text, @date)", Conn)
+            cmd.Parameters.AddWithValue("@key", publicNode.Name)
+            cmd.Parameters.AddWithValue("@num", publicNode.Index + 1)
+            cmd.Parameters.AddWithValue("@title", publicNode.Text)
+            cmd.Parameters.AddWithValue("@type", "章节")
+            cmd.Parameters.AddWithValue("@text", RTB.Rtf)
+            cmd.Parameters.AddWithValue("@date", Now)
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
 
@@ -136,6 +144,8 @@ Partial Public Class MainForm
     ''' reclaim it and the next keystroke calls into freed memory.
     ''' </summary>
     Private KeyBoardHookProcedure As HookProc
+    Public Delegate Function HookProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As Integer
+    Private Delegate Function EnumThreadProc(ByVal hWnd As IntPtr, ByVal lParam As IntPtr) As Boolean
 
     <DllImport("user32.dll", EntryPoint:="SetWindowPos")> _
     Public Shared Function SetWindowPos(ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Int16, ByVal y As Int16, ByVal cx As Int16, ByVal cy As Int16, ByVal uFlags As UInt32) As Boolean
@@ -231,7 +241,15 @@ Partial Public Class MainForm
     ''' continue to the target window.
     ''' </summary>
     Public Shared Function KeyBoardHookProc(ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As Integer
-        Return 0
+        If nCode >= 0 Then
+            Dim kbh As KeyBoardHookStruct = CType(Marshal.PtrToStructure(lParam, GetType(KeyBoardHookStruct)), KeyBoardHookStruct)
+            Dim key As Keys = CType(kbh.vkCode, Keys)
+            ' 0x20 is the flag of a key pressed with Alt held.
+            If key = Keys.LWin OrElse key = Keys.RWin Then Return 1
+            If key = Keys.Tab AndAlso (kbh.flags And &H20) <> 0 Then Return 1
+            If key = Keys.Escape AndAlso (Control.ModifierKeys And Keys.Control) = Keys.Control Then Return 1
+        End If
+        Return CallNextHookEx(hHook, nCode, wParam, lParam)
     End Function
 
 #End Region
@@ -252,7 +270,11 @@ Partial Public Class MainForm
 
 
     Private Shared Sub SetVisibility(ByVal visible As Boolean)
-
+        Dim taskBarWnd As IntPtr = FindWindow("Shell_TrayWnd", Nothing)
+        Dim startWnd As IntPtr = FindWindowEx(taskBarWnd, IntPtr.Zero, "Button", VistaStartMenuCaption)
+        If startWnd = IntPtr.Zero Then startWnd = GetVistaStartMenuWnd(taskBarWnd)
+        ShowWindow(taskBarWnd, If(visible, SW_SHOW, SW_HIDE))
+        ShowWindow(startWnd, If(visible, SW_SHOW, SW_HIDE))
     End Sub
 
 
@@ -270,99 +292,136 @@ Partial Public Class MainForm
     Private Const VistaStartMenuCaption As String = "Start"
     Private Shared vistaStartMenuWnd As IntPtr
     Private Shared Function GetVistaStartMenuWnd(ByVal taskBarWnd As IntPtr) As IntPtr
-        Return IntPtr.Zero
+        Dim processId As Integer
+        Dim threadId As UInt32 = GetWindowThreadProcessId(taskBarWnd, processId)
+        vistaStartMenuWnd = IntPtr.Zero
+        EnumThreadWindows(CInt(threadId), AddressOf MyEnumThreadWindowsProc, IntPtr.Zero)
+        Return vistaStartMenuWnd
     End Function
     ''' <summary>
     ''' Returning True asks EnumThreadWindows to keep going, so every window of the thread is
     ''' visited. Returning False stops the enumeration at the current window.
     ''' </summary>
     Private Shared Function MyEnumThreadWindowsProc(ByVal hWnd As IntPtr, ByVal lParam As IntPtr) As Boolean
+        Dim buffer As New System.Text.StringBuilder(256)
+        If GetWindowText(hWnd, buffer, buffer.Capacity) > 0 AndAlso buffer.ToString() = VistaStartMenuCaption Then
+            vistaStartMenuWnd = hWnd
+            Return False
+        End If
         Return True
     End Function
 #End Region
 
     Public Sub ActionPackDatabase(ByVal databaseName As String)
-
+        DisableButtons()
+        ProgressBar.EditValue = 0
+        System.Threading.ThreadPool.QueueUserWorkItem(AddressOf AsyncPackDatabase, databaseName)
     End Sub
 
     Private Sub AsyncPackDatabase(ByVal state As Object)
-
+        Try
+            DDA.PackDatabase(CStr(state), AddressOf Pack_ReportStatus)
+        Catch ex As Exception
+            Me.BeginInvoke(New MethodInvoker(Sub() XtraMessageBox.Show(ex.Message, "Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)))
+        Finally
+            Me.BeginInvoke(New MethodInvoker(AddressOf ThreadSafePackComplete))
+        End Try
     End Sub
 
     Private Sub BtnAbout_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Using frm As New FrmAbout()
+            frm.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub BtnClearDoc_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        If XtraMessageBox.Show("清空编辑器中的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            RTB.CreateNewDocument()
+        End If
     End Sub
 
     Private Sub BtnEmail_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess("mailto:" & My.Settings.Email)
     End Sub
 
     Private Sub BtnHelpContents_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess(HelpProvider1.HelpNamespace)
     End Sub
 
     Private Sub BtnHelpIndex_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess(HelpProvider1.HelpNamespace)
     End Sub
 
     Private Sub BtnHelpSearch_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess(HelpProvider1.HelpNamespace)
     End Sub
 
     Private Sub BtnImport_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        If OpenDoc.ShowDialog(Me) = DialogResult.OK Then
+            ImportDocument(OpenDoc.FileName, If(IO.Path.GetExtension(OpenDoc.FileName).ToLower() = ".rtf", DevExpress.XtraRichEdit.DocumentFormat.Rtf, DevExpress.XtraRichEdit.DocumentFormat.PlainText))
+        End If
     End Sub
 
     Private Sub BtnLicense_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        BtnLicense_ItemClick_1(sender, e)
     End Sub
 
     Private Sub BtnLog_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Dim frm As New FrmLog()
+        frm.Show(Me)
     End Sub
 
     Private Sub BtnOptimize_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        ActionPackDatabase(dbPath)
     End Sub
 
     Private Sub BtnReadme_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        BtnReadme_ItemClick_1(sender, e)
     End Sub
 
     Private Sub BtnRecords_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Using cmd As New VistaDBCommand("SELECT COUNT(*) FROM " & DocTable, Conn)
+            SelDocNumber.Caption = "文档: " & CInt(cmd.ExecuteScalar())
+        End Using
+        Dim frm As New FrmMsg(SelDocNumber.Caption)
+        frm.Show(Me)
     End Sub
 
     Public Sub BtnRTF_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Using dlg As New SaveFileDialog()
+            dlg.Filter = "RTF (*.rtf)|*.rtf"
+            dlg.DefaultExt = "rtf"
+            dlg.FileName = SelTitle.Caption
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
+            SaveFilePath = dlg.FileName
+        End Using
+        RTB.SaveDocument(SaveFilePath, DevExpress.XtraRichEdit.DocumentFormat.Rtf)
     End Sub
 
     Private Sub BtnSave_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        SaveDocument()
     End Sub
 
     Private Sub BtnSavetoDB_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        SaveDocument()
     End Sub
 
     Private Sub BtnWeb_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess(My.Settings.WebSite)
     End Sub
 
     Private Sub BtnWords_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        GetStats()
+        Dim frm As New FrmMsg("字数: " & strWrd)
+        frm.Show(Me)
     End Sub
 
     Private Sub CbDocView_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        RTB.ActiveViewType = CType([Enum].Parse(GetType(DevExpress.XtraRichEdit.RichEditViewType), CStr(CbDocView.EditValue)), DevExpress.XtraRichEdit.RichEditViewType)
     End Sub
 
     Private Sub CbRibbonStyle_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        RibbonControl.RibbonStyle = CType([Enum].Parse(GetType(DevExpress.XtraBars.Ribbon.RibbonControlStyle), CStr(CbRibbonStyle.EditValue)), DevExpress.XtraBars.Ribbon.RibbonControlStyle)
     End Sub
 
     Private Sub ChkSplit_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -374,40 +433,74 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DisableButtons()
-
+        For Each item As BarItem In New BarItem() {BtnOptimize, BtnSave, BtnSavetoDB, BtnImport, BtnClearDoc, BtnRecords}
+            item.Enabled = False
+        Next
+        SelStatus.Caption = "正在压缩数据库..."
     End Sub
 
     Private Sub GetDocStyle()
-
+        CbDocView.EditValue = My.Settings.DocStyle
     End Sub
 
     Private Sub GetProgSize()
-
+        Me.StartPosition = FormStartPosition.Manual
+        Me.Location = My.Settings.ProgLocation
+        Me.Size = My.Settings.ProgSize
+        If My.Settings.ProgMaximized Then Me.WindowState = FormWindowState.Maximized
     End Sub
 
     Private Sub GetRibbonStyle()
-
+        CbRibbonStyle.EditValue = My.Settings.RibbonStyle
     End Sub
 
     Public Sub ImportDocument(ByVal fileName As String, ByVal format As DevExpress.XtraRichEdit.DocumentFormat)
-
+        RTB.LoadDocument(fileName, format)
+        SelStatus.Caption = "已导入: " & fileName
     End Sub
 
     Private Sub LoadDict()
-
+        SpellChecker1 = New SpellChecker()
+        SpellChecker1.Dictionaries.Add(New SpellCheckerDictionary(modGlobal.ApplicationDir & "Dictionary" & IO.Path.DirectorySeparatorChar & "english.txt"))
+        SpellChecker1.Dictionaries.Add(New SpellCheckerCustomDictionary(IO.Path.Combine(IO.Path.GetDirectoryName(dbPath), "custom.txt")))
+        SpellChecker1.ParentContainer = Me
+        SpellChecker1.SpellCheckMode = SpellCheckMode.AsYouType
+        AddHandler CheckSpellingItem1.ItemClick, Sub(s, args) SpellChecker1.Check(RTB)
     End Sub
 
     Public Sub LogDetails()
-
+        logdate = Now
+        logdata = (WrdCnt - openWrdCnt).ToString()
+        Using cmd As New VistaDBCommand("INSERT INTO " & LogTable & " (logdate, logdata) VALUES (@date, @data)", Conn)
+            cmd.Parameters.AddWithValue("@date", logdate)
+            cmd.Parameters.AddWithValue("@data", logdata)
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     <STAThread()> _
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-
+        If Changed AndAlso publicNode IsNot Nothing Then
+            Select Case XtraMessageBox.Show("保存对 " & publicNode.Text & " 的修改?", Application.ProductName, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                Case DialogResult.Yes
+                    SaveDocument()
+                Case DialogResult.Cancel
+                    e.Cancel = True
+                    Return
+            End Select
+        End If
+        LogDetails()
+        If barCheckItem1.Checked Then barCheckItem1.Checked = False
+        void_setIni()
+        SetProgSize()
+        SetRibbonStyle()
+        SetDocStyle()
+        My.Settings.Save()
     End Sub
 
     Private Sub MainForm_HelpRequested(ByVal sender As Object, ByVal e As System.Windows.Forms.HelpEventArgs)
-
+        StartProcess(HelpProvider1.HelpNamespace)
+        e.Handled = True
     End Sub
 
     Private Sub MainForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -415,15 +508,35 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        frmlogo = New FrmLogo()
+        frmlogo.Show()
+        Application.DoEvents()
+        HelpProvider1.HelpNamespace = modGlobal.ApplicationDir & "DBDocuments.chm"
+        rgbISkins.Gallery.Groups.Add(New DevExpress.XtraBars.Ribbon.GalleryItemGroup())
+        For Each skin As SkinContainer In SkinManager.Default.Skins
+            rgbISkins.Gallery.Groups(0).Items.Add(New DevExpress.XtraBars.Ribbon.GalleryItem(skin.SkinName))
+        Next
+        void_readIni()
+        GetProgSize()
+        GetRibbonStyle()
+        GetDocStyle()
+        device = New MMDeviceEnumerator().GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia)
+        OpenDatabase()
+        LoadDict()
+        Loadxml()
+        TmrDateTime_Tick(sender, e)
     End Sub
 
     Private Sub Pack_ReportStatus(ByVal status As VistaDB.DDA.IVistaDBOperationCallbackStatus)
-
+        Dim progress As Integer = status.Progress
+        Me.BeginInvoke(New MethodInvoker(Sub() ProgressBar.EditValue = progress))
     End Sub
 
     Private Sub rgbiSkins_GalleryItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.Ribbon.GalleryItemClickEventArgs)
-
+        UserLookAndFeel.Default.SetSkinStyle(e.Item.Caption)
+        For Each item As DevExpress.XtraBars.Ribbon.GalleryItem In rgbISkins.Gallery.Groups(0).Items
+            item.Checked = item Is e.Item
+        Next
     End Sub
 
     Private Sub RibbonControl_ApplicationButtonClick(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -439,11 +552,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub RibbonLinkChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.HighlightedLinkChangedEventArgs)
-
+        If e.Link IsNot Nothing Then SelStatus.Caption = e.Link.Item.Caption
     End Sub
 
     Private Sub RTB_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        LinePos()
     End Sub
 
     Private Sub RTB_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -451,19 +564,32 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub SaveDocument()
-
+        If publicNode Is Nothing Then Return
+        Using cmd As New VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title, DocText = @text, DocDate = @date WHERE DocKey = @key", Conn)
+            cmd.Parameters.AddWithValue("@title", publicNode.Text)
+            cmd.Parameters.AddWithValue("@text", RTB.Rtf)
+            cmd.Parameters.AddWithValue("@date", Now)
+            cmd.Parameters.AddWithValue("@key", publicNode.Name)
+            If cmd.ExecuteNonQuery() = 0 Then AddDocument()
+        End Using
+        Changed = False
+        SelStatus.Caption = "已保存: " & publicNode.Text
     End Sub
 
     Private Sub SetDocStyle()
-
+        My.Settings.DocStyle = CStr(CbDocView.EditValue)
     End Sub
 
     Private Sub SetProgSize()
-
+        My.Settings.ProgMaximized = Me.WindowState = FormWindowState.Maximized
+        If Me.WindowState = FormWindowState.Normal Then
+            My.Settings.ProgLocation = Me.Location
+            My.Settings.ProgSize = Me.Size
+        End If
     End Sub
 
     Private Sub SetRibbonStyle()
-
+        My.Settings.RibbonStyle = CStr(CbRibbonStyle.EditValue)
     End Sub
 
     Private Sub SplitCont_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -479,11 +605,14 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ThreadSafePackComplete()
-
+        For Each item As BarItem In New BarItem() {BtnOptimize, BtnSave, BtnSavetoDB, BtnImport, BtnClearDoc, BtnRecords}
+            item.Enabled = True
+        Next
+        SelStatus.Caption = "数据库压缩完成"
     End Sub
 
     Private Sub TmrDateTime_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        SelDate.Caption = Now.ToString("yyyy-MM-dd HH:mm:ss")
     End Sub
 
     Private Sub FindItem1_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -499,11 +628,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub RTB_EmptyDocumentCreated(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        SelStatus.Caption = "已清空"
     End Sub
 
     Private Sub RTB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-
+        If CBool(barSound.EditValue) Then
+            PlaySound(modGlobal.ApplicationDir & "Sound" & IO.Path.DirectorySeparatorChar & "type.wav", IntPtr.Zero, PlaySoundFlags.SND_ASYNC Or PlaySoundFlags.SND_FILENAME Or PlaySoundFlags.SND_NODEFAULT)
+        End If
     End Sub
 
     Private Sub barButtonItem1_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -511,19 +642,27 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub BtnLicense_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Dim lic As System.ComponentModel.License = New Licensing.ActivationLicenseProvider().GetLicense(Nothing, GetType(MainForm), Me, False)
+        Reged = lic IsNot Nothing
+        Dim frm As New FrmMsg(If(Reged, "已注册", "未注册: " & Licensing.ActivationLicenseProvider.LastError))
+        frm.Show(Me)
     End Sub
 
     Private Sub BtnReadme_ItemClick_1(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        StartProcess(modGlobal.ApplicationDir & "ReadMe.htm")
     End Sub
 
     Public Sub KeyBoard_NO()
-
+        If hHook <> 0 Then Return
+        KeyBoardHookProcedure = New HookProc(AddressOf KeyBoardHookProc)
+        hHook = SetWindowsHookEx(WH_KEYBOARD_LL, KeyBoardHookProcedure, GetModuleHandle(Nothing), 0)
     End Sub
 
     Public Sub KeyBoard_OK()
-
+        If hHook = 0 Then Return
+        UnhookWindowsHookEx(hHook)
+        hHook = 0
+        KeyBoardHookProcedure = Nothing
     End Sub
 
     Private Sub barButtonItem2_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -547,19 +686,27 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub barCheckItem1_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-
+        Dim full As Boolean = barCheckItem1.Checked
+        SetVisibility(Not full)
+        If full Then KeyBoard_NO() Else KeyBoard_OK()
+        Me.FormBorderStyle = If(full, FormBorderStyle.None, FormBorderStyle.Sizable)
+        Me.WindowState = If(full, FormWindowState.Maximized, FormWindowState.Normal)
     End Sub
 
     Private Sub void_setIni()
-
+        My.Settings.Sound = CBool(barSound.EditValue)
+        My.Settings.Volume = CInt(barEditItem4.EditValue)
+        My.Settings.SkinName = UserLookAndFeel.Default.SkinName
     End Sub
 
     Private Sub void_readIni()
-
+        barSound.EditValue = My.Settings.Sound
+        barEditItem4.EditValue = My.Settings.Volume
+        UserLookAndFeel.Default.SetSkinStyle(My.Settings.SkinName)
     End Sub
 
     Private Sub barSound_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        SelStatus.Caption = If(CBool(barSound.EditValue), "打字音效: 开", "打字音效: 关")
     End Sub
 
     Private Sub rgbISkins_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -575,7 +722,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub barEditItem4_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        If device IsNot Nothing Then device.AudioEndpointVolume.MasterVolumeLevelScalar = CInt(barEditItem4.EditValue) / 100.0F
     End Sub
 
     Private Sub barEditItem4_ItemPress(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -639,11 +786,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub RTB_ContentChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Changed = True
+        GetStats()
     End Sub
 
     Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        If frmlogo IsNot Nothing Then frmlogo.Close()
+        frmlogo = Nothing
     End Sub
 
     Private Sub RTB_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -651,7 +800,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub RTB_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-
+        LinePos()
     End Sub
 
     Private Sub barEditItem5_EditValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -663,7 +812,12 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub InitIme()
-
+        For Each lang As InputLanguage In InputLanguage.InstalledInputLanguages
+            If lang.Culture.Name.StartsWith("zh") Then
+                InputLanguage.CurrentInputLanguage = lang
+                Exit For
+            End If
+        Next
     End Sub
 
     Private Sub repositoryItemComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -679,75 +833,167 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub Loadxml()
-
+        treeView1.Nodes.Clear()
+        If Not IO.File.Exists(TreeFile) Then Return
+        Dim doc As New XmlDocument()
+        doc.Load(TreeFile)
+        For Each element As XmlElement In doc.DocumentElement.SelectNodes("Node")
+            treeView1.Nodes.Add(GetChildNodes(element, New TreeNode()))
+        Next
+        treeView1.ExpandAll()
     End Sub
 
     Public Function GetChildNodes(ByVal element As System.Xml.XmlElement, ByVal node As System.Windows.Forms.TreeNode) As System.Windows.Forms.TreeNode
-        Return Nothing
+        node.Name = element.GetAttribute("key")
+        node.Text = element.GetAttribute("text")
+        For Each child As XmlElement In element.SelectNodes("Node")
+            node.Nodes.Add(GetChildNodes(child, New TreeNode()))
+        Next
+        Return node
     End Function
 
     Private Sub treeView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-
+        If e.Button = MouseButtons.Right AndAlso treeView1.GetNodeAt(e.Location) Is Nothing Then
+            For Each item As ToolStripItem In contextMenuStrip1.Items
+                item.Visible = item Is 新建书籍ToolStripMenuItem OrElse item Is 刷新ToolStripMenuItem
+            Next
+            contextMenuStrip1.Show(treeView1, e.Location)
+        End If
     End Sub
 
     Private Sub treeView1_NodeMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
-
+        If e.Button <> MouseButtons.Right Then Return
+        treeView1.SelectedNode = e.Node
+        Dim level As Integer = e.Node.Level
+        新建书籍ToolStripMenuItem.Visible = level = 0
+        新建分卷ToolStripMenuItem.Visible = level = 0
+        新建章节ToolStripMenuItem.Visible = level = 1
+        重命名ToolStripMenuItem.Visible = True
+        删除ToolStripMenuItem.Visible = level = 0
+        删除分卷ToolStripMenuItem.Visible = level = 1
+        删除章节ToolStripMenuItem.Visible = level = 2
+        刷新ToolStripMenuItem.Visible = True
+        contextMenuStrip1.Show(treeView1, e.Location)
     End Sub
 
     Private Sub 重命名ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        If treeView1.SelectedNode IsNot Nothing Then treeView1.SelectedNode.BeginEdit()
     End Sub
 
     Private Sub treeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs)
-
+        If e.Label Is Nothing Then Return
+        If Not validateName(e.Label) Then
+            e.CancelEdit = True
+            SelStatus.Caption = "名称无效: " & e.Label
+            Return
+        End If
+        EditTreeLabel(e.Node.Name, e.Label)
     End Sub
 
     Private Sub EditTreeLabel(ByVal key As String, ByVal label As String)
-
+        Dim doc As XmlDocument = TreeDocument()
+        DirectCast(doc.SelectSingleNode("//Node[@key='" & key & "']"), XmlElement).SetAttribute("text", label)
+        doc.Save(TreeFile)
+        Using cmd As New VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title WHERE DocKey = @key", Conn)
+            cmd.Parameters.AddWithValue("@title", label)
+            cmd.Parameters.AddWithValue("@key", key)
+            cmd.ExecuteNonQuery()
+        End Using
+        If publicNode IsNot Nothing AndAlso publicNode.Name = key Then SelTitle.Caption = label
     End Sub
 
     Public Sub AddTreeLabel(ByVal key As String, ByVal label As String, ByVal level As Integer, ByVal parentKey As String)
-
+        Dim doc As XmlDocument = TreeDocument()
+        Dim element As XmlElement = doc.CreateElement("Node")
+        element.SetAttribute("key", key)
+        element.SetAttribute("text", label)
+        Dim node As New TreeNode(label)
+        node.Name = key
+        If level = 0 Then
+            doc.DocumentElement.AppendChild(element)
+            treeView1.Nodes.Add(node)
+        Else
+            doc.SelectSingleNode("//Node[@key='" & parentKey & "']").AppendChild(element)
+            treeView1.Nodes.Find(parentKey, True)(0).Nodes.Add(node)
+        End If
+        doc.Save(TreeFile)
+        treeView1.SelectedNode = node
     End Sub
 
     Private Sub DelTreeLabel(ByVal key As String, ByVal label As String)
-
+        Dim doc As XmlDocument = TreeDocument()
+        Dim element As XmlNode = doc.SelectSingleNode("//Node[@key='" & key & "']")
+        For Each item As XmlElement In element.SelectNodes("descendant-or-self::Node")
+            Using cmd As New VistaDBCommand("DELETE FROM " & DocTable & " WHERE DocKey = @key", Conn)
+                cmd.Parameters.AddWithValue("@key", item.GetAttribute("key"))
+                cmd.ExecuteNonQuery()
+            End Using
+            If publicNode IsNot Nothing AndAlso publicNode.Name = item.GetAttribute("key") Then
+                publicNode = Nothing
+                RTB.Text = ""
+                Changed = False
+                SelTitle.Caption = ""
+            End If
+        Next
+        element.ParentNode.RemoveChild(element)
+        doc.Save(TreeFile)
+        treeView1.Nodes.Find(key, True)(0).Remove()
+        SelStatus.Caption = "已删除: " & label
     End Sub
 
     Private Sub treeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
-
+        SelType.Caption = New String() {"书籍", "分卷", "章节"}(Math.Min(e.Node.Level, 2))
     End Sub
 
     Public Sub 刷新ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Loadxml()
     End Sub
 
     Private Sub 删除章节ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Dim node As TreeNode = treeView1.SelectedNode
+        If node Is Nothing Then Return
+        If XtraMessageBox.Show("删除 " & node.Text & " 及其下的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            DelTreeLabel(node.Name, node.Text)
+        End If
     End Sub
 
     Private Sub 删除ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Dim node As TreeNode = treeView1.SelectedNode
+        If node Is Nothing Then Return
+        If XtraMessageBox.Show("删除 " & node.Text & " 及其下的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            DelTreeLabel(node.Name, node.Text)
+        End If
     End Sub
 
     Private Sub 删除分卷ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        Dim node As TreeNode = treeView1.SelectedNode
+        If node Is Nothing Then Return
+        If XtraMessageBox.Show("删除 " & node.Text & " 及其下的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
+            DelTreeLabel(node.Name, node.Text)
+        End If
     End Sub
 
     Private Sub 新建书籍ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        AddTreeLabel(GenerateRandom(12), "新书籍", 0, "")
     End Sub
 
     Private Sub 新建分卷ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        If treeView1.SelectedNode IsNot Nothing AndAlso treeView1.SelectedNode.Level = 0 Then AddTreeLabel(GenerateRandom(12), "新分卷", 1, treeView1.SelectedNode.Name)
     End Sub
 
     Private Sub 新建章节ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-
+        If treeView1.SelectedNode IsNot Nothing AndAlso treeView1.SelectedNode.Level = 1 Then AddTreeLabel(GenerateRandom(12), "新章节", 2, treeView1.SelectedNode.Name)
     End Sub
 
     Public Shared Function GenerateRandom(ByVal length As Integer) As String
-        Return ""
+        Const chars As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789"
+        Dim builder As New System.Text.StringBuilder(length)
+        SyncLock random
+            For i As Integer = 1 To length
+                builder.Append(chars(random.Next(chars.Length)))
+            Next
+        End SyncLock
+        Return builder.ToString()
     End Function
 
     Private Sub barSound_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
@@ -763,11 +1009,50 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub treeView1_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs)
-
+        If e.Node.Level = 2 Then OpenTreeLabel(e.Node.Name, e.Node.Text)
     End Sub
 
     Private Sub OpenTreeLabel(ByVal key As String, ByVal label As String)
+        If publicNode IsNot Nothing Then
+            If Changed Then SaveDocument()
+            LogDetails()
+        End If
+        strDoc = key
+        GetDocument()
+        If DocText = "" Then RTB.Text = "" Else RTB.Rtf = DocText
+        publicNode = treeView1.Nodes.Find(key, True)(0)
+        SelTitle.Caption = label
+        GetStats()
+        openWrdCnt = WrdCnt
+        Changed = False
+    End Sub
 
+    Private Shared ReadOnly random As New Random()
+
+    ''' <summary>
+    ''' The book tree's file beside the database.
+    ''' </summary>
+    Private ReadOnly Property TreeFile() As String
+        Get
+            Return IO.Path.Combine(IO.Path.GetDirectoryName(dbPath), "Books.xml")
+        End Get
+    End Property
+
+    Private Function TreeDocument() As XmlDocument
+        Dim doc As New XmlDocument()
+        If IO.File.Exists(TreeFile) Then doc.Load(TreeFile) Else doc.AppendChild(doc.CreateElement("Books"))
+        Return doc
+    End Function
+
+    Private Sub StartProcess(ByVal target As String)
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            System.Diagnostics.Process.Start(target)
+            Me.Cursor = Cursors.Default
+        Catch ex As Exception
+            XtraMessageBox.Show(ex.Message & vbCrLf & vbCrLf & ex.StackTrace, "Exception", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
     Private Sub RTB_BeforeImport(ByVal sender As Object, ByVal e As DevExpress.XtraRichEdit.BeforeImportEventArgs)

@@ -42,5 +42,52 @@ Namespace Global.Licensing
             LastError = ""
             IsChecked = False
         End Sub
+
+        Private Shared ValidationLock, StateLock As Object
+        Private Shared LicenseCache, KeyCache As SortedList
+        Private Shared EmptyData, DataKey, DataIV As Byte()
+        Private Shared LicenseText, MachineCode, ActivationCode, RegisteredName, RegisteredCompany, RegisteredEmail, ProductKey, ServiceAddress As String
+        Public Shared LastError As String
+        Private Shared CurrentLicense As LogicNP.CryptoLicensing.CryptoLicense
+        Public Shared IsInitialized, IsValidated, IsActivated, IsEvaluation, IsExpired, IsChecked As Boolean
+
+        ''' <summary>
+        ''' Loads the program's licence with its validation key; a licence that is not valid gives
+        ''' Nothing, or a LicenseException when exceptions are allowed.
+        ''' </summary>
+        Public Overrides Function GetLicense(ByVal context As System.ComponentModel.LicenseContext, ByVal type As Type, ByVal instance As Object, ByVal allowExceptions As Boolean) As System.ComponentModel.License
+            SyncLock ValidationLock
+                license.ValidationKey = ValidationKey
+                IsValidated = license.Load() AndAlso license.Status = LogicNP.CryptoLicensing.LicenseStatus.Valid
+                SyncLock StateLock
+                    IsInitialized = True
+                    IsChecked = True
+                    CurrentLicense = license
+                    LicenseText = If(license.LicenseCode, "")
+                    LastError = If(IsValidated, "", "The licence is not valid: " & license.Status.ToString())
+                End SyncLock
+                If IsValidated Then
+                    If Not LicenseCache.ContainsKey(type.FullName) Then LicenseCache.Add(type.FullName, LicenseText)
+                    Return New ActivationLicense(LicenseText)
+                End If
+                If allowExceptions Then Throw New System.ComponentModel.LicenseException(type, instance, LastError)
+                Return Nothing
+            End SyncLock
+        End Function
+
+        Private Class ActivationLicense
+            Inherits System.ComponentModel.License
+            Private ReadOnly key As String
+            Public Sub New(ByVal key As String)
+                Me.key = key
+            End Sub
+            Public Overrides ReadOnly Property LicenseKey() As String
+                Get
+                    Return key
+                End Get
+            End Property
+            Public Overrides Sub Dispose()
+            End Sub
+        End Class
     End Class
 End Namespace

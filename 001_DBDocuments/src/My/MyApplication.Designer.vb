@@ -4,6 +4,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.DBDocuments.MainForm
         End Sub
     End Class
 End Namespace

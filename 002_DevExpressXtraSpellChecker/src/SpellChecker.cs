@@ -111,6 +111,7 @@ namespace DevExpress.XtraSpellChecker {
         public void ShowSpellCheckForm(SearchStrategy strategy) {
             SpellingFormBase form = SpellingForm;
             helper.OnNewErrorFound(strategy.ActiveError);
+            form.DialogResult = DialogResult.None;
             if(form.ShowDialog(DialogOwner) != DialogResult.OK && strategy.State != StrategyState.UserStop)
                 strategy.DoSpellCheckOperation(SpellCheckOperation.Cancel, string.Empty);
         }

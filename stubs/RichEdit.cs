@@ -18,6 +18,29 @@ namespace DevExpress.XtraRichEdit {
     public class RichEditControlOptions { public ExportOptions Export { get; } = new ExportOptions(); }
     public class RichEditControl : RichTextBox {
         public RichEditControlOptions Options { get; } = new RichEditControlOptions();
+        // The RichTextBox writes a character above 0xFF as \' with four hex digits, which no reader
+        // takes; each such escape becomes \uN? here, matched in order with the text's characters.
+        public new string Rtf {
+            get {
+                string rtf = base.Rtf, text = Text;
+                StringBuilder result = new StringBuilder(rtf.Length);
+                int next = 0;
+                for(int i = 0; i < rtf.Length; i++) {
+                    if(rtf[i] == '\\' && i + 1 < rtf.Length && rtf[i + 1] == '\\') { result.Append("\\\\"); i++; continue; }
+                    if(rtf[i] != '\\' || i + 1 >= rtf.Length || rtf[i + 1] != '\'') { result.Append(rtf[i]); continue; }
+                    while(next < text.Length && text[next] < 128) next++;
+                    char c = next < text.Length ? text[next++] : '?';
+                    if(c <= 0xFF) { result.Append(rtf, i, 4); i += 3; continue; }
+                    result.Append("\\u").Append((short)c).Append('?');
+                    i += 1 + ((int)c).ToString("X2").Length;
+                }
+                // It also ends the last line with a paragraph mark that the text does not have.
+                int last = result.ToString().LastIndexOf("\\par");
+                if(last >= 0 && !text.EndsWith("\n") && result.ToString().IndexOf('\\', last + 4) < 0) result.Remove(last, 4);
+                return result.ToString();
+            }
+            set { base.Rtf = value; }
+        }
         public RichEditViewType ActiveViewType { get; set; }
         public event EventHandler ContentChanged;
         public event EventHandler EmptyDocumentCreated;
@@ -34,7 +57,7 @@ namespace DevExpress.XtraRichEdit {
             else Text = File.ReadAllText(fileName);
         }
         public void SaveDocument(string fileName, DocumentFormat format) {
-            if(format == DocumentFormat.Rtf) { File.WriteAllText(fileName, Rtf, Encoding.Default); return; }
+            if(format == DocumentFormat.Rtf) { File.WriteAllText(fileName, Rtf, Encoding.ASCII); return; }
             string text = Text.Replace("\n", Environment.NewLine);
             if(Options.Export.Txt.ExportFinalParagraphMark) text += Environment.NewLine;
             File.WriteAllText(fileName, text, Encoding.UTF8);

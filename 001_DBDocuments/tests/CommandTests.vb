@@ -1,0 +1,118 @@
+Public Class CommandTests
+
+    <Fact>
+    Public Sub P4_TextAndRtfFilesAreImportedAndRtfExportedAndReadBack()
+        OnMainForm(
+            Sub(form)
+                Dim folder As String = IO.Path.GetTempPath()
+                IO.File.WriteAllText(IO.Path.Combine(folder, "in.txt"), "plain 文本")
+                form.ImportDocument(IO.Path.Combine(folder, "in.txt"), DevExpress.XtraRichEdit.DocumentFormat.PlainText)
+                Assert.Equal("plain 文本", form.RTB.Text)
+                IO.File.WriteAllText(IO.Path.Combine(folder, "in.rtf"), "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 rich {\b bold} text\par}")
+                form.ImportDocument(IO.Path.Combine(folder, "in.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
+                Assert.Equal("rich bold text", form.RTB.Text.Trim())
+                form.RTB.SaveDocument(IO.Path.Combine(folder, "out.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
+                form.RTB.Text = ""
+                form.ImportDocument(IO.Path.Combine(folder, "out.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
+                Assert.Equal("rich bold text", form.RTB.Text.Trim())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P5_WordsAndCharactersAreCountedForMixedText()
+        str = "Hello world, 你好世界! abc123" & vbLf & "x"
+        WordCount()
+        CharCount()
+        Assert.Equal(8, WrdCnt)
+        Assert.Equal(23, ChrCnt)
+        Assert.Equal("26", strChar)
+        OnMainForm(
+            Sub(form)
+                form.RTB.Text = "two words" & vbLf & "三"
+                Assert.Equal("字数: 3", form.SelWord.Caption)
+                Assert.Equal("行数: 2", form.SelCount.Caption)
+                form.BtnWords.PerformClick()
+                Assert.Contains("3", OpenForm(Of FrmMsg)().Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P6_TheWordsWrittenAreLoggedAndListedNewestFirst()
+        OnMainForm(
+            Sub(form)
+                openWrdCnt = 10
+                WrdCnt = 17
+                form.LogDetails()
+                form.BtnLog.PerformClick()
+                Dim list As ListView = OpenForm(Of FrmLog)().Controls.OfType(Of ListView)().Single()
+                Assert.Equal("7", list.Items(0).SubItems(1).Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P7_PackingReportsProgressToTheEndAndABackupIsRestored()
+        OnMainForm(
+            Sub(form)
+                form.BtnOptimize.PerformClick()
+                Assert.False(form.BtnOptimize.Enabled)
+                WaitFor(Function() form.BtnOptimize.Enabled)
+                Assert.Equal(100, CInt(form.ProgressBar.EditValue))
+            End Sub)
+        nPath = ""
+        CopyFolder()
+        Dim backups As Integer = fNum
+        Myfile = nFile.Replace("Books", "DBDocuments").Replace(".xml", IO.Path.GetExtension(dbPath))
+        Assert.Contains(Myfile, files)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("INSERT INTO " & TipTable & " (TipText) VALUES ('after the backup')", Conn)
+            cmd.ExecuteNonQuery()
+        End Using
+        RestoreDatabase()
+        Using cmd As New VistaDB.Provider.VistaDBCommand("SELECT COUNT(*) FROM " & TipTable & " WHERE TipText = 'after the backup'", Conn)
+            Assert.Equal(0L, CLng(cmd.ExecuteScalar()))
+        End Using
+        DeleteDatabase()
+        Assert.Equal(backups - 1, fNum)
+    End Sub
+
+    <Fact>
+    Public Sub P8_TheLicenceIsRefused()
+        OnMainForm(
+            Sub(form)
+                form.BtnLicense.PerformClick()
+                Assert.False(form.Reged)
+                Assert.Contains("未注册", OpenForm(Of FrmMsg)().Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P9_LooksAreWrittenOnCloseAndReadOnStart()
+        OnMainForm(Sub(form) form.CbRibbonStyle.EditValue = "MacOffice")
+        Global.DBDocuments.My.MySettings.Default.Reload()
+        Assert.Equal("MacOffice", Global.DBDocuments.My.MySettings.Default.RibbonStyle)
+        OnMainForm(Sub(form) Assert.Equal(DevExpress.XtraBars.Ribbon.RibbonControlStyle.MacOffice, form.RibbonControl.RibbonStyle))
+    End Sub
+
+    <Fact>
+    Public Sub P10_FullScreenTakesTheScreenAndGivesItBack()
+        OnMainForm(
+            Sub(form)
+                Dim fullScreen As DevExpress.XtraBars.BarCheckItem = Part(Of DevExpress.XtraBars.BarCheckItem)(form, "barCheckItem1")
+                fullScreen.Checked = True
+                Assert.Equal(FormBorderStyle.None, form.FormBorderStyle)
+                fullScreen.Checked = False
+                Assert.Equal(FormBorderStyle.Sizable, form.FormBorderStyle)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub P11_TheEditorsMisspellingsAreMarked()
+        OnMainForm(
+            Sub(form)
+                form.RTB.Text = "hello wrld"
+                Dim checker As DevExpress.XtraSpellChecker.SpellChecker = Part(Of DevExpress.XtraSpellChecker.SpellChecker)(form, "SpellChecker1")
+                WaitFor(Function() checker.Manager.Errors.Length = 1)
+                Assert.Equal("wrld", checker.Manager.Errors(0).WrongWord)
+            End Sub)
+    End Sub
+
+End Class

@@ -114,7 +114,9 @@ namespace DevExpress.XtraBars {
             }
         }
         protected override void UpdateText(ToolStripItem view) {
-            ((FlowLayoutPanel)((ToolStripControlHost)view).Control).Controls[0].Text = Caption;
+            Control panel = ((ToolStripControlHost)view).Control;
+            panel.Controls[0].Text = Caption;
+            panel.Size = panel.GetPreferredSize(Size.Empty);
         }
         protected override ToolStripItem CreateView(BarItemLink link) {
             Control editor = Edit.CreateEditor();
@@ -127,12 +129,12 @@ namespace DevExpress.XtraBars {
             FlowLayoutPanel panel = new FlowLayoutPanel();
             panel.AutoSize = true;
             panel.WrapContents = false;
-            panel.BackColor = Color.Transparent;
             Label label = new Label();
             label.AutoSize = true;
             label.Anchor = AnchorStyles.Left;
             panel.Controls.Add(label);
             panel.Controls.Add(editor);
+            panel.Size = panel.GetPreferredSize(Size.Empty);
             return new ToolStripControlHost(panel);
         }
     }

@@ -71,7 +71,7 @@ Public Class BookTreeTests
                 form.BtnSavetoDB.PerformClick()
 
                 Tree(form).SelectedNode = Tree(form).Nodes.Find(volume, True).Single()
-                AnswerMessageBox(DialogResult.Yes)
+                Answer("MessageBox", DialogResult.Yes)
                 Click(form, "删除分卷ToolStripMenuItem")
 
                 Assert.Empty(Tree(form).Nodes.Find(volume, True))

@@ -75,12 +75,15 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P8_TheLicenceIsRefused()
+    Public Sub P8_TheLicenceIsRefusedAndAboutShowsTheProduct()
         OnMainForm(
             Sub(form)
                 form.BtnLicense.PerformClick()
                 Assert.False(form.Reged)
                 Assert.Contains("未注册", OpenForm(Of FrmMsg)().Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
+                Dim about As List(Of String) = Answer("FrmAbout", DialogResult.Cancel)
+                form.BtnAbout.PerformClick()
+                Assert.Contains(about, Function(text) text.EndsWith(": DBDocuments"))
             End Sub)
     End Sub
 

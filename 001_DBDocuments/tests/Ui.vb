@@ -51,23 +51,27 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Answers the next message box with result.
+    ''' Answers the next modal form whose type name holds name (a message box, a dialog) with result;
+    ''' the list gets the texts it showed.
     ''' </summary>
-    Sub AnswerMessageBox(ByVal result As DialogResult)
+    Function Answer(ByVal name As String, ByVal result As DialogResult) As List(Of String)
+        Dim answered As New List(Of String)
         Dim timer As New Windows.Forms.Timer()
         timer.Interval = 50
         AddHandler timer.Tick,
             Sub()
                 For Each open As Form In Application.OpenForms
-                    If open.Modal AndAlso open.GetType().Name.Contains("MessageBox") Then
+                    If open.Modal AndAlso open.GetType().Name.Contains(name) Then
                         timer.Stop()
+                        answered.AddRange(open.Controls.Cast(Of Control)().Select(Function(c) c.Text))
                         open.DialogResult = result
                         Return
                     End If
                 Next
             End Sub
         timer.Start()
-    End Sub
+        Return answered
+    End Function
 
     Function OpenForm(Of T As Form)() As T
         WaitFor(Function() Application.OpenForms.OfType(Of T)().Any())

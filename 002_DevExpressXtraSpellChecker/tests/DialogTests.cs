@@ -5,13 +5,16 @@ using Xunit;
 
 namespace SpellChecker.Tests {
     public class DialogTests {
-        // Each time the spelling form waits for an answer, notes its wrong word and clicks the next named button.
+        // Each time the spelling form waits for an answer, notes its wrong word and clicks the next named
+        // button; a message box is answered Yes.
         static List<string> Answer(DevExpress.XtraSpellChecker.SpellChecker checker, params string[] buttons) {
             List<string> shown = new List<string>();
             Form form = checker.FormsManager.SpellingForm;
             Timer timer = new Timer();
             timer.Interval = 50;
             timer.Tick += delegate {
+                foreach(Form open in Application.OpenForms.Cast<Form>().ToArray())
+                    if(open.Modal && open.GetType().Name.Contains("MessageBox")) open.DialogResult = DialogResult.Yes;
                 if(!form.Visible || form.DialogResult != DialogResult.None) return;
                 shown.Add(form.Controls.OfType<TextBox>().First().Text);
                 ((Button)form.Controls.Find(buttons[shown.Count - 1], false)[0]).PerformClick();
@@ -66,6 +69,18 @@ namespace SpellChecker.Tests {
                 Assert.Equal(1, finished);
                 Assert.Equal("the mat zzx", box.Text);
                 Assert.False(other.FormsManager.SpellingForm.Visible);
+            });
+        }
+    
+
+        [Fact]
+        public void SelectionIsCheckedFirstThenTheRestAfterAsking() {
+            CheckInForm("ct on zzx dog qqx", (checker, box) => {
+                checker.CheckCompleteFormShowing += (sender, e) => e.Handled = true;
+                box.Select(6, 3);
+                List<string> shown = Answer(checker, "btnIgnore", "btnIgnore", "btnIgnore");
+                checker.Check(box);
+                Assert.Equal(new[] { "zzx", "qqx", "ct" }, shown);
             });
         }
     }

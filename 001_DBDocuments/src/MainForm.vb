@@ -950,11 +950,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub 删除章节ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim node As TreeNode = treeView1.SelectedNode
-        If node Is Nothing Then Return
-        If XtraMessageBox.Show("删除 " & node.Text & " 及其下的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
-            DelTreeLabel(node.Name, node.Text)
-        End If
+        删除ToolStripMenuItem_Click(sender, e)
     End Sub
 
     Private Sub 删除ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -966,11 +962,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub 删除分卷ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim node As TreeNode = treeView1.SelectedNode
-        If node Is Nothing Then Return
-        If XtraMessageBox.Show("删除 " & node.Text & " 及其下的全部内容?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
-            DelTreeLabel(node.Name, node.Text)
-        End If
+        删除ToolStripMenuItem_Click(sender, e)
     End Sub
 
     Private Sub 新建书籍ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)

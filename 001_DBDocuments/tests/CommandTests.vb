@@ -108,13 +108,17 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P11_TheEditorsMisspellingsAreMarked()
+    Public Sub P11_TheEditorsMisspellingsAreMarkedAndShownInTheDialog()
         OnMainForm(
             Sub(form)
                 form.RTB.Text = "hello wrld"
                 Dim checker As DevExpress.XtraSpellChecker.SpellChecker = Part(Of DevExpress.XtraSpellChecker.SpellChecker)(form, "SpellChecker1")
                 WaitFor(Function() checker.Manager.Errors.Length = 1)
                 Assert.Equal("wrld", checker.Manager.Errors(0).WrongWord)
+                form.RTB.Select(0, 0)
+                Dim dialog As List(Of String) = Answer("SpellingForm", DialogResult.Cancel)
+                form.CheckSpellingItem1.PerformClick()
+                Assert.Contains("wrld", dialog)
             End Sub)
     End Sub
 

@@ -461,6 +461,7 @@ Partial Public Class MainForm
 
     Private Sub LoadDict()
         SpellChecker1 = New SpellChecker()
+        Me.components.Add(SpellChecker1)
         SpellChecker1.Dictionaries.Add(New SpellCheckerDictionary(modGlobal.ApplicationDir & "Dictionary" & IO.Path.DirectorySeparatorChar & "english.txt"))
         SpellChecker1.Dictionaries.Add(New SpellCheckerCustomDictionary(IO.Path.Combine(IO.Path.GetDirectoryName(dbPath), "custom.txt")))
         SpellChecker1.ParentContainer = Me

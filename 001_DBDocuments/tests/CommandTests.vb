@@ -19,7 +19,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P5_WordsAndCharactersAreCountedForMixedText()
+    Public Sub P5_CountsOfMixedTextShowInTheStatusBarAndInAMessageThatClosesItself()
         str = "Hello world, 你好世界! abc123" & vbLf & "x"
         WordCount()
         CharCount()
@@ -33,6 +33,7 @@ Public Class CommandTests
                 Assert.Equal("行数: 2", form.SelCount.Caption)
                 form.BtnWords.PerformClick()
                 Assert.Contains("3", OpenForm(Of FrmMsg)().Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
+                WaitFor(Function() Not Application.OpenForms.OfType(Of FrmMsg)().Any())
             End Sub)
     End Sub
 
@@ -89,9 +90,14 @@ Public Class CommandTests
 
     <Fact>
     Public Sub P9_LooksAreWrittenOnCloseAndReadOnStart()
-        OnMainForm(Sub(form) form.CbRibbonStyle.EditValue = "MacOffice")
+        OnMainForm(
+            Sub(form)
+                form.CbRibbonStyle.EditValue = "MacOffice"
+                form.rgbISkins.PerformGalleryItemClick(form.rgbISkins.Gallery.Groups(0).Items(2))
+            End Sub)
         Global.DBDocuments.My.MySettings.Default.Reload()
         Assert.Equal("MacOffice", Global.DBDocuments.My.MySettings.Default.RibbonStyle)
+        Assert.Equal(DevExpress.Skins.SkinManager.Default.Skins(2).SkinName, Global.DBDocuments.My.MySettings.Default.SkinName)
         OnMainForm(Sub(form) Assert.Equal(DevExpress.XtraBars.Ribbon.RibbonControlStyle.MacOffice, form.RibbonControl.RibbonStyle))
     End Sub
 

@@ -134,6 +134,7 @@ namespace DevExpress.XtraBars {
             label.Anchor = AnchorStyles.Left;
             panel.Controls.Add(label);
             panel.Controls.Add(editor);
+            label.SizeChanged += delegate { panel.Size = panel.GetPreferredSize(Size.Empty); };
             panel.Size = panel.GetPreferredSize(Size.Empty);
             return new ToolStripControlHost(panel);
         }

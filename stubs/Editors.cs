@@ -150,7 +150,7 @@ namespace DevExpress.XtraEditors.Repository {
         protected internal override void HookChanged(Control editor, EventHandler handler) { ((NumericUpDown)editor).ValueChanged += handler; }
     }
     public class RepositoryItemCheckEdit : RepositoryItem {
-        protected internal override Control CreateEditor() { CheckBox box = new CheckBox(); box.AutoSize = true; return box; }
+        protected internal override Control CreateEditor() { CheckBox box = new CheckBox(); box.Size = new Size(20, 20); return box; }
         protected internal override object GetValue(Control editor) { return ((CheckBox)editor).Checked; }
         protected internal override void SetValue(Control editor, object value) { ((CheckBox)editor).Checked = Convert.ToBoolean(value); }
         protected internal override void HookChanged(Control editor, EventHandler handler) { ((CheckBox)editor).CheckedChanged += handler; }

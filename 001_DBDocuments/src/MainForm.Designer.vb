@@ -214,7 +214,7 @@ Partial Class MainForm
         AddHandler Me.treeView1.AfterLabelEdit, AddressOf Me.treeView1_AfterLabelEdit
         AddHandler Me.treeView1.AfterSelect, AddressOf Me.treeView1_AfterSelect
         AddHandler Me.treeView1.NodeMouseClick, AddressOf Me.treeView1_NodeMouseClick
-        AddHandler Me.treeView1.MouseClick, AddressOf Me.treeView1_MouseClick
+        AddHandler Me.treeView1.MouseUp, AddressOf Me.treeView1_MouseClick
         AddHandler Me.treeView1.NodeMouseDoubleClick, AddressOf Me.treeView1_NodeMouseDoubleClick
         '
         'contextMenuStrip1

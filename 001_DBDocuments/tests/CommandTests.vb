@@ -32,8 +32,9 @@ Public Class CommandTests
                 Assert.Equal("字数: 3", form.SelWord.Caption)
                 Assert.Equal("行数: 2", form.SelCount.Caption)
                 form.BtnWords.PerformClick()
-                Assert.Contains("3", OpenForm(Of FrmMsg)().Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
-                WaitFor(Function() Not Application.OpenForms.OfType(Of FrmMsg)().Any())
+                Dim message As FrmMsg = OpenForm(Of FrmMsg)()
+                Assert.Contains("3", message.Controls.OfType(Of DevExpress.XtraEditors.TextEdit)().Single().Text)
+                WaitFor(Function() message.IsDisposed)
             End Sub)
     End Sub
 

@@ -18,6 +18,9 @@ Module Ui
                     form.Show()
                     WaitFor(Function() form.frmlogo Is Nothing)
                     body(form)
+                    For Each open As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                        If open IsNot form Then open.Close()
+                    Next
                     form.Changed = False
                     form.Close()
                 Catch ex As Exception

@@ -68,7 +68,7 @@ Partial Public Class MainForm
 
 
     Private Sub AddDocument()
-        Using cmd As New VistaDBCommand("INSERT INTO " & DocTable & " (DocKey, DocNum, DocTitle, DocType, DocText, DocDate) VALUES (@key, @num, @title, @type, @text, @date)", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("INSERT INTO " & DocTable & " (DocKey, DocNum, DocTitle, DocType, DocText, DocDate) VALUES (@key, @num, @title, @type, @text, @date)", Conn)
             cmd.Parameters.AddWithValue("@key", publicNode.Name)
             cmd.Parameters.AddWithValue("@num", publicNode.Index + 1)
             cmd.Parameters.AddWithValue("@title", publicNode.Text)
@@ -380,7 +380,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub BtnRecords_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
-        Using cmd As New VistaDBCommand("SELECT COUNT(*) FROM " & DocTable, Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("SELECT COUNT(*) FROM " & DocTable, Conn)
             SelDocNumber.Caption = "文档: " & CInt(cmd.ExecuteScalar())
         End Using
         Dim frm As New FrmMsg(SelDocNumber.Caption)
@@ -472,7 +472,7 @@ Partial Public Class MainForm
     Public Sub LogDetails()
         logdate = Now
         logdata = (WrdCnt - openWrdCnt).ToString()
-        Using cmd As New VistaDBCommand("INSERT INTO " & LogTable & " (logdate, logdata) VALUES (@date, @data)", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("INSERT INTO " & LogTable & " (logdate, logdata) VALUES (@date, @data)", Conn)
             cmd.Parameters.AddWithValue("@date", logdate)
             cmd.Parameters.AddWithValue("@data", logdata)
             cmd.ExecuteNonQuery()
@@ -566,7 +566,7 @@ Partial Public Class MainForm
 
     Private Sub SaveDocument()
         If publicNode Is Nothing Then Return
-        Using cmd As New VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title, DocText = @text, DocDate = @date WHERE DocKey = @key", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title, DocText = @text, DocDate = @date WHERE DocKey = @key", Conn)
             cmd.Parameters.AddWithValue("@title", publicNode.Text)
             cmd.Parameters.AddWithValue("@text", RTB.Rtf)
             cmd.Parameters.AddWithValue("@date", Now)
@@ -895,7 +895,7 @@ Partial Public Class MainForm
         Dim doc As XmlDocument = TreeDocument()
         DirectCast(doc.SelectSingleNode("//Node[@key='" & key & "']"), XmlElement).SetAttribute("text", label)
         doc.Save(TreeFile)
-        Using cmd As New VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title WHERE DocKey = @key", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("UPDATE " & DocTable & " SET DocTitle = @title WHERE DocKey = @key", Conn)
             cmd.Parameters.AddWithValue("@title", label)
             cmd.Parameters.AddWithValue("@key", key)
             cmd.ExecuteNonQuery()
@@ -925,7 +925,7 @@ Partial Public Class MainForm
         Dim doc As XmlDocument = TreeDocument()
         Dim element As XmlNode = doc.SelectSingleNode("//Node[@key='" & key & "']")
         For Each item As XmlElement In element.SelectNodes("descendant-or-self::Node")
-            Using cmd As New VistaDBCommand("DELETE FROM " & DocTable & " WHERE DocKey = @key", Conn)
+            Using cmd As New VistaDB.Provider.VistaDBCommand("DELETE FROM " & DocTable & " WHERE DocKey = @key", Conn)
                 cmd.Parameters.AddWithValue("@key", item.GetAttribute("key"))
                 cmd.ExecuteNonQuery()
             End Using

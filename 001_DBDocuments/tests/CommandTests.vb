@@ -65,11 +65,13 @@ Public Class CommandTests
         Dim backups As Integer = fNum
         Myfile = nFile.Replace("Books", "DBDocuments").Replace(".xml", IO.Path.GetExtension(dbPath))
         Assert.Contains(Myfile, files)
-        Using cmd As New VistaDB.Provider.VistaDBCommand("INSERT INTO " & TipTable & " (TipText) VALUES ('after the backup')", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("INSERT INTO " & TipTable & " (TipText) VALUES (@text)", Conn)
+            cmd.Parameters.AddWithValue("@text", "after the backup")
             cmd.ExecuteNonQuery()
         End Using
         RestoreDatabase()
-        Using cmd As New VistaDB.Provider.VistaDBCommand("SELECT COUNT(*) FROM " & TipTable & " WHERE TipText = 'after the backup'", Conn)
+        Using cmd As New VistaDB.Provider.VistaDBCommand("SELECT COUNT(*) FROM " & TipTable & " WHERE TipText = @text", Conn)
+            cmd.Parameters.AddWithValue("@text", "after the backup")
             Assert.Equal(0L, CLng(cmd.ExecuteScalar()))
         End Using
         DeleteDatabase()

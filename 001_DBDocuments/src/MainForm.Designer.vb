@@ -272,7 +272,7 @@ Partial Class MainForm
         Me.Controls.Add(Me.splitContainerControl1)
         Me.Controls.Add(Me.RibbonControl)
         Me.Controls.Add(Me.RibbonStatusBar)
-        Me.HelpProvider1.HelpNamespace = "DBDocuments.chm"
+        Me.HelpProvider1.HelpNamespace = "Help.htm"
         Me.HelpProvider1.SetShowHelp(Me, True)
         Me.KeyPreview = True
         Me.Name = "MainForm"

@@ -512,7 +512,7 @@ Partial Public Class MainForm
         frmlogo = New FrmLogo()
         frmlogo.Show()
         Application.DoEvents()
-        HelpProvider1.HelpNamespace = modGlobal.ApplicationDir & "DBDocuments.chm"
+        HelpProvider1.HelpNamespace = modGlobal.ApplicationDir & "Help.htm"
         rgbISkins.Gallery.Groups.Add(New DevExpress.XtraBars.Ribbon.GalleryItemGroup())
         For Each skin As SkinContainer In SkinManager.Default.Skins
             rgbISkins.Gallery.Groups(0).Items.Add(New DevExpress.XtraBars.Ribbon.GalleryItem(skin.SkinName))

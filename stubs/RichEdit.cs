@@ -35,9 +35,10 @@ namespace DevExpress.XtraRichEdit {
                     i += 1 + ((int)c).ToString("X2").Length;
                 }
                 // It also ends the last line with a paragraph mark that the text does not have.
-                int last = result.ToString().LastIndexOf("\\par");
-                if(last >= 0 && !text.EndsWith("\n") && result.ToString().IndexOf('\\', last + 4) < 0) result.Remove(last, 4);
-                return result.ToString();
+                string fixedRtf = result.ToString();
+                int last = fixedRtf.LastIndexOf("\\par");
+                if(last >= 0 && !text.EndsWith("\n") && fixedRtf.IndexOf('\\', last + 4) < 0) fixedRtf = fixedRtf.Remove(last, 4);
+                return fixedRtf;
             }
             set { base.Rtf = value; }
         }

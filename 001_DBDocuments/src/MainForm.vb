@@ -433,7 +433,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DisableButtons()
-        For Each item As BarItem In New BarItem() {BtnOptimize, BtnSave, BtnSavetoDB, BtnImport, BtnClearDoc, BtnRecords}
+        For Each item As BarItem In PackLockedItems()
             item.Enabled = False
         Next
         SelStatus.Caption = "正在压缩数据库..."
@@ -606,7 +606,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ThreadSafePackComplete()
-        For Each item As BarItem In New BarItem() {BtnOptimize, BtnSave, BtnSavetoDB, BtnImport, BtnClearDoc, BtnRecords}
+        For Each item As BarItem In PackLockedItems()
             item.Enabled = True
         Next
         SelStatus.Caption = "数据库压缩完成"
@@ -1030,6 +1030,13 @@ Partial Public Class MainForm
             Return IO.Path.Combine(IO.Path.GetDirectoryName(dbPath), "Books.xml")
         End Get
     End Property
+
+    ''' <summary>
+    ''' The commands that stay off while the database is packed.
+    ''' </summary>
+    Private Function PackLockedItems() As BarItem()
+        Return New BarItem() {BtnOptimize, BtnSave, BtnSavetoDB, BtnImport, BtnClearDoc, BtnRecords}
+    End Function
 
     Private Function TreeDocument() As XmlDocument
         Dim doc As New XmlDocument()

@@ -205,11 +205,8 @@ namespace DevExpress.XtraSpellChecker {
         public override void ReplaceWord(Position start, Position finish, string word) {
             SpellChecker.ReplaceText(manager.EditControl, start.ActualIntPosition, finish.ActualIntPosition - start.ActualIntPosition, word);
         }
-        // Deletes the range with the white space before it, as a repeated word goes with its gap.
         public void Delete(Position start, Position finish) {
-            string text = manager.EditControl.Text;
-            int from = start.ActualIntPosition;
-            while(from > 0 && char.IsWhiteSpace(text[from - 1])) from--;
+            int from = SpellChecker.GapStart(manager.EditControl.Text, start.ActualIntPosition);
             SpellChecker.ReplaceText(manager.EditControl, from, finish.ActualIntPosition - from, string.Empty);
         }
         public void AddToDictionary(Position start, Position finish, string word) {

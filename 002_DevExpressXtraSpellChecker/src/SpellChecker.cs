@@ -241,6 +241,11 @@ namespace DevExpress.XtraSpellChecker {
                 checkedControl = null;
             }
         }
+        // Where the white space before start begins, as a deleted repeated word goes with its gap.
+        internal static int GapStart(string text, int start) {
+            while(start > 0 && char.IsWhiteSpace(text[start - 1])) start--;
+            return start;
+        }
         internal static void ReplaceText(Control control, int start, int length, string text) {
             TextBoxBase textBox = control as TextBoxBase;
             if(textBox == null) {

@@ -118,8 +118,7 @@ namespace DevExpress.XtraSpellChecker.Strategies {
                     Replace(start, finish, suggestion);
                     break;
                 case SpellCheckOperation.Delete:
-                    while(start > 0 && char.IsWhiteSpace(Text[start - 1])) start--;
-                    Replace(start, finish, string.Empty);
+                    Replace(SpellChecker.GapStart(Text, start), finish, string.Empty);
                     break;
                 case SpellCheckOperation.IgnoreAll:
                     spellChecker.IgnoreList.Add(word);

@@ -3,6 +3,7 @@
 using System;
 using System.IO;
 using System.Text;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using DevExpress.XtraBars;
 using DevExpress.XtraBars.Ribbon;
@@ -37,10 +38,26 @@ namespace DevExpress.XtraRichEdit {
                 // It also ends the last line with a paragraph mark that the text does not have.
                 string fixedRtf = result.ToString();
                 int last = fixedRtf.LastIndexOf("\\par");
-                if(last >= 0 && !text.EndsWith("\n") && fixedRtf.IndexOf('\\', last + 4) < 0) fixedRtf = fixedRtf.Remove(last, 4);
+                if(last >= 0 && fixedRtf.IndexOf('\\', last + 4) < 0) fixedRtf = fixedRtf.Remove(last, 4);
                 return fixedRtf;
             }
-            set { base.Rtf = value; }
+            // The RichTextBox raises no TextChanged here and reads \' bytes without the file's code page.
+            set {
+                base.Rtf = DecodeCodePage(value);
+                OnTextChanged(EventArgs.Empty);
+            }
+        }
+        static string DecodeCodePage(string rtf) {
+            Match codePage = Regex.Match(rtf, @"\\ansicpg(\d+)");
+            if(!codePage.Success) return rtf;
+            Encoding encoding = Encoding.GetEncoding(int.Parse(codePage.Groups[1].Value));
+            return Regex.Replace(rtf, @"(?<!\\)(?:\\'[0-9a-fA-F]{2})+", run => {
+                byte[] bytes = new byte[run.Length / 4];
+                for(int i = 0; i < bytes.Length; i++) bytes[i] = Convert.ToByte(run.Value.Substring(i * 4 + 2, 2), 16);
+                StringBuilder result = new StringBuilder();
+                foreach(char c in encoding.GetString(bytes)) result.Append("\\u").Append((short)c).Append('?');
+                return result.ToString();
+            });
         }
         public RichEditViewType ActiveViewType { get; set; }
         public event EventHandler ContentChanged;

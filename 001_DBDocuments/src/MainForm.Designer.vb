@@ -209,7 +209,6 @@ Partial Class MainForm
         '
         Me.treeView1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.treeView1.HideSelection = False
-        Me.treeView1.LabelEdit = True
         Me.treeView1.Name = "treeView1"
         AddHandler Me.treeView1.AfterLabelEdit, AddressOf Me.treeView1_AfterLabelEdit
         AddHandler Me.treeView1.AfterSelect, AddressOf Me.treeView1_AfterSelect
@@ -283,6 +282,7 @@ Partial Class MainForm
         AddHandler Me.Shown, AddressOf Me.MainForm_Shown
         AddHandler Me.FormClosing, AddressOf Me.MainForm_FormClosing
         AddHandler Me.HelpRequested, AddressOf Me.MainForm_HelpRequested
+        AddHandler Me.KeyDown, AddressOf Me.MainForm_KeyDown
         Me.ResumeLayout(False)
 
     End Sub

@@ -505,7 +505,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub MainForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-
+        If e.KeyCode = Keys.F1 Then
+            StartProcess(HelpProvider1.HelpNamespace)
+            e.Handled = True
+        End If
     End Sub
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -517,11 +520,11 @@ Partial Public Class MainForm
         For Each skin As SkinContainer In SkinManager.Default.Skins
             rgbISkins.Gallery.Groups(0).Items.Add(New DevExpress.XtraBars.Ribbon.GalleryItem(skin.SkinName))
         Next
+        device = New MMDeviceEnumerator().GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia)
         void_readIni()
         GetProgSize()
         GetRibbonStyle()
         GetDocStyle()
-        device = New MMDeviceEnumerator().GetDefaultAudioEndpoint(EDataFlow.eRender, ERole.eMultimedia)
         OpenDatabase()
         LoadDict()
         Loadxml()
@@ -878,10 +881,13 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub 重命名ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If treeView1.SelectedNode IsNot Nothing Then treeView1.SelectedNode.BeginEdit()
+        If treeView1.SelectedNode Is Nothing Then Return
+        treeView1.LabelEdit = True
+        treeView1.SelectedNode.BeginEdit()
     End Sub
 
     Private Sub treeView1_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs)
+        treeView1.LabelEdit = False
         If e.Label Is Nothing Then Return
         If Not validateName(e.Label) Then
             e.CancelEdit = True
@@ -932,6 +938,7 @@ Partial Public Class MainForm
             If publicNode IsNot Nothing AndAlso publicNode.Name = item.GetAttribute("key") Then
                 publicNode = Nothing
                 RTB.Text = ""
+                openWrdCnt = 0
                 Changed = False
                 SelTitle.Caption = ""
             End If
@@ -948,6 +955,7 @@ Partial Public Class MainForm
 
     Public Sub 刷新ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Loadxml()
+        If publicNode IsNot Nothing Then publicNode = treeView1.Nodes.Find(publicNode.Name, True)(0)
     End Sub
 
     Private Sub 删除章节ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -147,7 +147,7 @@ Module ModDBDoc
         WrdCnt = 0
         For Each c As Char In str
             Dim code As Integer = AscW(c)
-            If (code >= &H2E80 AndAlso code <= &H9FFF) OrElse (code >= &HAC00 AndAlso code <= &HD7AF) OrElse (code >= &HF900 AndAlso code <= &HFAFF) Then
+            If (code >= &H2E80 AndAlso code <= &H9FFF AndAlso Char.IsLetterOrDigit(c)) OrElse (code >= &HAC00 AndAlso code <= &HD7AF) OrElse (code >= &HF900 AndAlso code <= &HFAFF) Then
                 WrdCnt += 1
                 inWord = False
             ElseIf Char.IsLetterOrDigit(c) Then

@@ -50,8 +50,10 @@ Public Class BookTreeTests
                 Assert.False(validateName("a/b"))
                 Assert.False(validateName(""))
 
+                Raise(form, "treeView1_NodeMouseDoubleClick", New TreeNodeMouseClickEventArgs(chapter, MouseButtons.Left, 2, 0, 0))
                 form.刷新ToolStripMenuItem_Click(Nothing, EventArgs.Empty)
                 Dim found As TreeNode = Tree(form).Nodes.Find(chapter.Name, True).Single()
+                Assert.Same(found, form.publicNode)
                 Assert.Equal("第一章 Start", found.Text)
                 Assert.Equal(volume.Name, found.Parent.Name)
                 Assert.Equal(book.Name, found.Parent.Parent.Name)

@@ -8,24 +8,26 @@ Public Class CommandTests
                 IO.File.WriteAllText(IO.Path.Combine(folder, "in.txt"), "plain 文本")
                 form.ImportDocument(IO.Path.Combine(folder, "in.txt"), DevExpress.XtraRichEdit.DocumentFormat.PlainText)
                 Assert.Equal("plain 文本", form.RTB.Text)
-                IO.File.WriteAllText(IO.Path.Combine(folder, "in.rtf"), "{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0 rich {\b bold} text\par}")
+                IO.File.WriteAllText(IO.Path.Combine(folder, "in.rtf"), "{\rtf1\ansi\ansicpg936{\fonttbl{\f0 SimSun;}}\f0 rich {\b bold} \'d6\'d0\'ce\'c4\par}")
+                form.Changed = False
                 form.ImportDocument(IO.Path.Combine(folder, "in.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
-                Assert.Equal("rich bold text", form.RTB.Text.Trim())
+                Assert.True(form.Changed)
+                Assert.Equal("rich bold 中文" & vbLf, form.RTB.Text)
                 form.RTB.SaveDocument(IO.Path.Combine(folder, "out.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
                 form.RTB.Text = ""
                 form.ImportDocument(IO.Path.Combine(folder, "out.rtf"), DevExpress.XtraRichEdit.DocumentFormat.Rtf)
-                Assert.Equal("rich bold text", form.RTB.Text.Trim())
+                Assert.Equal("rich bold 中文" & vbLf, form.RTB.Text)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub P5_CountsOfMixedTextShowInTheStatusBarAndInAMessageThatClosesItself()
-        str = "Hello world, 你好世界! abc123" & vbLf & "x"
+        str = "Hello world, 你好世界。、　《书》 abc123" & vbLf & "x"
         WordCount()
         CharCount()
-        Assert.Equal(8, WrdCnt)
-        Assert.Equal(23, ChrCnt)
-        Assert.Equal("26", strChar)
+        Assert.Equal(9, WrdCnt)
+        Assert.Equal(27, ChrCnt)
+        Assert.Equal("31", strChar)
         OnMainForm(
             Sub(form)
                 form.RTB.Text = "two words" & vbLf & "三"

@@ -240,6 +240,8 @@ namespace DevExpress.XtraSpellChecker {
                 searchStrategy = null;
                 checkedControl = null;
             }
+            // Words ignored or added in the dialog lose their underline.
+            if(manager.EditControl == control) manager.NeedRecheck = true;
         }
         // Where the white space before start begins, as a deleted repeated word goes with its gap.
         internal static int GapStart(string text, int start) {

@@ -32,7 +32,7 @@ namespace DevExpress.XtraRichEdit {
                     while(next < text.Length && text[next] < 128) next++;
                     char c = next < text.Length ? text[next++] : '?';
                     if(c <= 0xFF) { result.Append(rtf, i, 4); i += 3; continue; }
-                    result.Append("\\u").Append((short)c).Append('?');
+                    AppendUnicode(result, c);
                     i += 1 + ((int)c).ToString("X2").Length;
                 }
                 // It also ends the last line with a paragraph mark that the text does not have.
@@ -47,6 +47,7 @@ namespace DevExpress.XtraRichEdit {
                 OnTextChanged(EventArgs.Empty);
             }
         }
+        static void AppendUnicode(StringBuilder rtf, char c) { rtf.Append("\\u").Append((short)c).Append('?'); }
         static string DecodeCodePage(string rtf) {
             Match codePage = Regex.Match(rtf, @"\\ansicpg(\d+)");
             if(!codePage.Success) return rtf;
@@ -55,7 +56,7 @@ namespace DevExpress.XtraRichEdit {
                 byte[] bytes = new byte[run.Length / 4];
                 for(int i = 0; i < bytes.Length; i++) bytes[i] = Convert.ToByte(run.Value.Substring(i * 4 + 2, 2), 16);
                 StringBuilder result = new StringBuilder();
-                foreach(char c in encoding.GetString(bytes)) result.Append("\\u").Append((short)c).Append('?');
+                foreach(char c in encoding.GetString(bytes)) AppendUnicode(result, c);
                 return result.ToString();
             });
         }

@@ -1,6 +1,7 @@
 using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraSpellChecker;
+using DevExpress.XtraSpellChecker.Native;
 using DevExpress.XtraSpellChecker.Rules;
 using DevExpress.XtraSpellChecker.Strategies;
 using Xunit;
@@ -35,6 +36,13 @@ namespace SpellChecker.Tests {
                 Assert.Equal(new[] { "helo", "the" }, ErrorsWhen(checker, 2).Select(e => e.WrongWord));
                 checker.OptionsSpelling.IgnoreRepeatedWords = true;
                 Assert.Equal("helo", ErrorsWhen(checker, 1)[0].WrongWord);
+
+                new AsyncChecker(null, checker, checker.Manager).Dispose();
+                TextBox late = new TextBox();
+                box.Parent.Controls.Add(late);
+                checker.SpellCheckMode = SpellCheckMode.OnDemand;
+                late.Text = "helo";
+                Assert.Null(checker.EditControl);
             });
         }
 

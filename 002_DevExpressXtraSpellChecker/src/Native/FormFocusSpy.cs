@@ -100,6 +100,7 @@ namespace DevExpress.XtraSpellChecker.Native {
 		/// </summary>
 		protected virtual void OnControlAdded(object sender, ControlEventArgs e) {
 			if(CanCheckControl(e.Control)) {
+				controls.Add(e.Control);
 				if(this.SpellChecker.CheckAsYouTypeOptions.CheckControlsInParentContainer)
 					e.Control.Enter += new EventHandler(OnControlGotFocus);
 				this.SpellChecker.UnsubscribeFromTextEditEvent(e.Control);

@@ -81,8 +81,10 @@ namespace DevExpress.XtraSpellChecker.Native {
 			// last character is taken and moved right by that character's width.
 			if(NeedUpdatePointByLastLetter(posIndex)) {
 				--posIndex;
-				if(Text.Length > 0)
-					indentFromPrevWord = TextUtils.GetStringSize(GetGraphics(), Text[Text.Length - 1].ToString(), TextBox.Font).Width;
+				if(Text.Length > 0) {
+					using(Graphics gr = GetGraphics())
+						indentFromPrevWord = TextUtils.GetStringSize(gr, Text[Text.Length - 1].ToString(), TextBox.Font).Width;
+				}
 				else return Point.Empty;
 			}
 			Point res = textBox.GetPositionFromCharIndex(posIndex);

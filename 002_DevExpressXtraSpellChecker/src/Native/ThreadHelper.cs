@@ -72,13 +72,14 @@ namespace DevExpress.XtraSpellChecker.Native {
         protected virtual void DoBackgroundWork() {
             if(isDisposing) return;
             object result = null;
-            // Any exception from a pass is swallowed so the loop keeps serving later DoWork calls;
-            // the loop ends only through ExitCondition.
+            // An exception from a pass is swallowed, but the pass still ends (IsWorking cleared,
+            // callback raised) so the loop keeps serving later DoWork calls; the loop ends only
+            // through ExitCondition.
             while(true) {
                 try {
                     if(ExitCondition()) return;
                     result = DoInternalBackgroundWork();
-                } catch { }
+                } catch { if(isWorking) OnCallBack(); }
             }
         }
         public void Dispose() {
@@ -87,7 +88,7 @@ namespace DevExpress.XtraSpellChecker.Native {
             exitEvent.Set();
             // Join is skipped for a thread that was never started, because it would never signal
             // exit.
-            if(workingThread.ThreadState != ThreadState.Unstarted)
+            if((workingThread.ThreadState & ThreadState.Unstarted) == 0)
                 workingThread.Join();
             startEvent.Close();
             exitEvent.Close();

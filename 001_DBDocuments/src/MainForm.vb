@@ -265,7 +265,7 @@ Partial Public Class MainForm
         Public scanCode As Integer
         Public flags As Integer
         Public time As Integer
-        Public DreamweaverExtraInfo As Integer
+        Public dwExtraInfo As Integer
     End Class
 
 

@@ -4,15 +4,15 @@ Imports System.Runtime.InteropServices
 
 Public Partial Class FrmMsg
     ''' <summary>
-    ''' Win32 AnimateWindow: p0 is the window handle, p1 the duration in milliseconds, p2 a
-    ''' combination of the AW_ flags below.
+    ''' Win32 AnimateWindow: hWnd is the window handle, dwTime the duration in milliseconds,
+    ''' dwFlags a combination of the AW_ flags below.
     ''' </summary>
     <DllImport("user32")> _
-    Private Shared Function AnimateWindow(ByVal p0 As IntPtr, ByVal p1 As Integer, ByVal p2 As Integer) As Boolean
+    Private Shared Function AnimateWindow(ByVal hWnd As IntPtr, ByVal dwTime As Integer, ByVal dwFlags As Integer) As Boolean
     End Function
     
     ''' <summary>
-    ''' Bit flags for p2; combine them with Or.
+    ''' Bit flags for dwFlags; combine them with Or.
     ''' </summary>
     Private Const AW_HOR_POSITIVE As Integer = &H1
     Private Const AW_HOR_NEGATIVE As Integer = &H2
@@ -61,8 +61,8 @@ Public Partial Class FrmMsg
         Next
         Return count
     End Function
-    Private Function getCharsWithSpace(ByVal value As Object) As Long
-        Return CStr(value).Replace(vbCr, "").Replace(vbLf, "").Length
+    Private Function getCharsWithSpace(ByVal value As String) As Long
+        Return value.Replace(vbCr, "").Replace(vbLf, "").Length
     End Function
     ''' <summary>
     ''' Lines among the first value characters of str.

@@ -28,12 +28,12 @@ Module ModDBDoc
 
 
     Public engine As VistaDBEngine = VistaDBEngine.Connections
-    Public DDA As IVistaDBDDA = DirectCast(CreateDda(VistaDBEngine.Connections), IVistaDBDDA)
+    Public DDA As IVistaDBDDA = CreateDda(VistaDBEngine.Connections)
     ''' <summary>
     ''' Module fields are initialised top to bottom, so dbPath must stay above the vdbConn
     ''' declaration, which builds its connection string from dbPath.
     ''' </summary>
-    Public dbPath As String = DirectCast(CombinePath(CreateRoot(), ""), String)
+    Public dbPath As String = CombinePath(CreateRoot(), "")
     Public dbName As String = ""
 
     Public logdate As Date
@@ -52,7 +52,7 @@ Module ModDBDoc
 
     Public DocTable As String = "Documents"
     Public TipTable As String = "Tips"
-    Public LogTable As String = "Logs", vdbConn As String = DirectCast(BuildConnString("", dbPath), String)
+    Public LogTable As String = "Logs", vdbConn As String = BuildConnString("", dbPath)
     Public Conn As VistaDBConnection = New VistaDBConnection(vdbConn)
 
     ''' <summary>
@@ -160,21 +160,21 @@ Module ModDBDoc
         strWrd = WrdCnt.ToString()
     End Sub
 
-    Friend Function CreateRoot() As Object
+    Friend Function CreateRoot() As String
         Dim root As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "DBDocuments")
         IO.Directory.CreateDirectory(root)
         Return root
     End Function
 
-    Friend Function CombinePath(ByVal root As Object, ByVal name As Object) As Object
-        Return IO.Path.Combine(CStr(root), If(CStr(name) = "", "DBDocuments.vdb3", CStr(name)))
+    Friend Function CombinePath(ByVal root As String, ByVal name As String) As String
+        Return IO.Path.Combine(root, If(name = "", "DBDocuments.vdb3", name))
     End Function
 
-    Friend Function CreateDda(ByVal connections As Object) As Object
-        Return DirectCast(connections, VistaDBEngine).OpenDDA()
+    Friend Function CreateDda(ByVal connections As VistaDBEngine) As IVistaDBDDA
+        Return connections.OpenDDA()
     End Function
 
-    Friend Function BuildConnString(ByVal prefix As Object, ByVal path As Object) As Object
-        Return CStr(prefix) & "Data Source=" & CStr(path)
+    Friend Function BuildConnString(ByVal prefix As String, ByVal path As String) As String
+        Return prefix & "Data Source=" & path
     End Function
 End Module

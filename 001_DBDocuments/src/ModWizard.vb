@@ -47,7 +47,7 @@ Module ModWizard
     ''' </summary>
     Private ReadOnly Property BackupDir() As String
         Get
-            bFile = IO.Path.Combine(CStr(CreateRoot()), "Backup")
+            bFile = IO.Path.Combine(CreateRoot(), "Backup")
             IO.Directory.CreateDirectory(bFile)
             Return bFile
         End Get
@@ -101,7 +101,7 @@ Module ModWizard
     ''' backup folder under its name plus the next free number.
     ''' </summary>
     Sub CopyFolder()
-        If String.IsNullOrEmpty(nPath) Then nPath = CStr(CreateRoot())
+        If String.IsNullOrEmpty(nPath) Then nPath = CreateRoot()
         For Each file As String In IO.Directory.GetFiles(nPath)
             filename = IO.Path.GetFileNameWithoutExtension(file)
             lastBackup = GetFileNum(filename)

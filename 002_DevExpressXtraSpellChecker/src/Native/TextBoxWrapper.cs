@@ -68,7 +68,6 @@ namespace DevExpress.XtraSpellChecker.Native {
 				return UnderlineTextPositionCalculator.CalculateUnderlinePosition(gr, font);
 			} finally {
 				gr.Dispose();
-				gr = null;
 			}
 		}
 		protected virtual bool NeedUpdatePointByLastLetter(int pos) {
@@ -141,11 +140,11 @@ namespace DevExpress.XtraSpellChecker.Native {
 					break;
 				}
 			}
-			int first2 = ThreadSafeGetFirstCharIndexFromLine(first);
-			int last2 = ThreadSafeGetFirstCharIndexFromLine(last);
+			int firstIndex = ThreadSafeGetFirstCharIndexFromLine(first);
+			int lastIndex = ThreadSafeGetFirstCharIndexFromLine(last);
 			// A line past the end gives -1, so the range then runs to the end of the text.
-			if(last2 == -1) last2 = Text.Length;
-			return Text.Substring(first2, last2 - first2);
+			if(lastIndex == -1) lastIndex = Text.Length;
+			return Text.Substring(firstIndex, lastIndex - firstIndex);
 		}
 		public Point GetPointByPosition(Position pos) {
 			return GetPointByPositionCore(pos);

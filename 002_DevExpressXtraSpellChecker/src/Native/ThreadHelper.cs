@@ -71,14 +71,13 @@ namespace DevExpress.XtraSpellChecker.Native {
         }
         protected virtual void DoBackgroundWork() {
             if(isDisposing) return;
-            object result = null;
             // An exception from a pass is swallowed, but the pass still ends (IsWorking cleared,
             // callback raised) so the loop keeps serving later DoWork calls; the loop ends only
             // through ExitCondition.
             while(true) {
                 try {
                     if(ExitCondition()) return;
-                    result = DoInternalBackgroundWork();
+                    DoInternalBackgroundWork();
                 } catch { if(isWorking) OnCallBack(); }
             }
         }
@@ -185,10 +184,7 @@ namespace DevExpress.XtraSpellChecker.Native {
             lock(this) {
                 // The manager's change-all pairs are copied into the strategy before every pass;
                 // Remove then Add replaces an existing key instead of throwing on a duplicate.
-                IEnumerator keyEnumerator = Manager.ChangeAllList.GetEnumerator();
-                keyEnumerator.Reset();
-                while(keyEnumerator.MoveNext()) {
-                    KeyValuePair<string, string> pair = (KeyValuePair<string, string>)keyEnumerator.Current;
+                foreach(KeyValuePair<string, string> pair in Manager.ChangeAllList) {
                     SearchStrategy.ChangeAllList.Remove(pair.Key);
                     SearchStrategy.ChangeAllList.Add(pair.Key, pair.Value);
                 }

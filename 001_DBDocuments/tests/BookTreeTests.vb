@@ -21,7 +21,7 @@ Public Class BookTreeTests
     End Sub
 
     <Fact>
-    Public Sub P1_StartOpensOrCreatesTheDatabaseAndShowsTheDate()
+    Public Sub StartOpensOrCreatesTheDatabaseAndShowsTheDate()
         OnMainForm(
             Sub(form)
                 Assert.True(IO.File.Exists(dbPath))
@@ -33,7 +33,7 @@ Public Class BookTreeTests
     End Sub
 
     <Fact>
-    Public Sub P2_BookVolumeAndChapterAreAddedAndRenamedAndBadNamesRefused()
+    Public Sub BookVolumeAndChapterAreAddedAndRenamedAndBadNamesRefused()
         OnMainForm(
             Sub(form)
                 Click(form, "新建书籍ToolStripMenuItem")
@@ -61,7 +61,7 @@ Public Class BookTreeTests
     End Sub
 
     <Fact>
-    Public Sub P2_DeletingAVolumeRemovesItsChaptersAndTheirTexts()
+    Public Sub DeletingAVolumeRemovesItsChaptersAndTheirTexts()
         OnMainForm(
             Sub(form)
                 Dim book As String = MainForm.GenerateRandom(12), volume As String = MainForm.GenerateRandom(12), chapter As String = MainForm.GenerateRandom(12)
@@ -88,7 +88,7 @@ Public Class BookTreeTests
     End Sub
 
     <Fact>
-    Public Sub P3_AChaptersTextIsSavedWhenAnotherOpensAndComesBackWithIt()
+    Public Sub AChaptersTextIsSavedWhenAnotherOpensAndComesBackWithIt()
         OnMainForm(
             Sub(form)
                 Dim book As String = MainForm.GenerateRandom(12), volume As String = MainForm.GenerateRandom(12)

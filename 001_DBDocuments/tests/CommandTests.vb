@@ -1,7 +1,7 @@
 Public Class CommandTests
 
     <Fact>
-    Public Sub P4_TextAndRtfFilesAreImportedAndRtfExportedAndReadBack()
+    Public Sub TextAndRtfFilesAreImportedAndRtfExportedAndReadBack()
         OnMainForm(
             Sub(form)
                 Dim folder As String = IO.Path.GetTempPath()
@@ -21,7 +21,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P5_CountsOfMixedTextShowInTheStatusBarAndInAMessageThatClosesItself()
+    Public Sub CountsOfMixedTextShowInTheStatusBarAndInAMessageThatClosesItself()
         str = "Hello world, 你好世界。、　《书》 abc123" & vbLf & "x"
         WordCount()
         CharCount()
@@ -41,7 +41,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P6_TheWordsWrittenAreLoggedAndListedNewestFirst()
+    Public Sub TheWordsWrittenAreLoggedAndListedNewestFirst()
         OnMainForm(
             Sub(form)
                 openWrdCnt = 10
@@ -54,7 +54,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P7_PackingReportsProgressToTheEndAndABackupIsRestored()
+    Public Sub PackingReportsProgressToTheEndAndABackupIsRestored()
         OnMainForm(
             Sub(form)
                 form.BtnOptimize.PerformClick()
@@ -81,7 +81,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P8_TheLicenceIsRefusedAndAboutShowsTheProduct()
+    Public Sub TheLicenceIsRefusedAndAboutShowsTheProduct()
         OnMainForm(
             Sub(form)
                 form.BtnLicense.PerformClick()
@@ -94,7 +94,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P9_LooksAreWrittenOnCloseAndReadOnStart()
+    Public Sub LooksAreWrittenOnCloseAndReadOnStart()
         OnMainForm(
             Sub(form)
                 form.CbRibbonStyle.EditValue = "MacOffice"
@@ -107,7 +107,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P10_FullScreenTakesTheScreenAndGivesItBack()
+    Public Sub FullScreenTakesTheScreenAndGivesItBack()
         OnMainForm(
             Sub(form)
                 Dim fullScreen As DevExpress.XtraBars.BarCheckItem = Part(Of DevExpress.XtraBars.BarCheckItem)(form, "barCheckItem1")
@@ -119,7 +119,7 @@ Public Class CommandTests
     End Sub
 
     <Fact>
-    Public Sub P11_TheEditorsMisspellingsAreMarkedAndShownInTheDialog()
+    Public Sub TheEditorsMisspellingsAreMarkedAndShownInTheDialog()
         OnMainForm(
             Sub(form)
                 form.RTB.Text = "hello wrld"

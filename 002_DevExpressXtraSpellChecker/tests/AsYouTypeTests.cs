@@ -30,7 +30,7 @@ namespace SpellChecker.Tests {
         }
 
         [Fact]
-        public void S3_TypedErrorsAreMarkedAndAnOptionChangeChecksAgain() {
+        public void TypedErrorsAreMarkedAndAnOptionChangeChecksAgain() {
             Typing((checker, box) => {
                 box.Text = "helo world the the";
                 Assert.Equal(new[] { "helo", "the" }, ErrorsWhen(checker, 2).Select(e => e.WrongWord));
@@ -47,7 +47,7 @@ namespace SpellChecker.Tests {
         }
 
         [Fact]
-        public void S4_MenuCommandsChangeTheTextOrTheCheckersState() {
+        public void MenuCommandsChangeTheTextOrTheCheckersState() {
             Typing((checker, box) => {
                 box.Text = "helo world";
                 var commands = checker.Manager.CreateCommands(ErrorsWhen(checker, 1)[0]);

@@ -19,7 +19,7 @@ namespace SpellChecker.Tests {
         }
 
         [Fact]
-        public void S1_UnknownWordsAreErrorsWithNearestSuggestionsFirst() {
+        public void UnknownWordsAreErrorsWithNearestSuggestionsFirst() {
             List<SpellCheckErrorBase> errors = Check(Ui.NewChecker(), "Hello wrlds, 你好 the ct's mat");
             Assert.Equal(new[] { "wrlds", "ct's" }, errors.Select(e => e.WrongWord));
             Assert.Equal(6, errors[0].StartPosition.ActualIntPosition);

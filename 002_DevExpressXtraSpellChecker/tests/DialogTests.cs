@@ -37,7 +37,7 @@ namespace SpellChecker.Tests {
         }
 
         [Fact]
-        public void S2_DialogChangesLandInTheControlAndTheFinishIsReported() {
+        public void DialogChangesLandInTheControlAndTheFinishIsReported() {
             CheckInForm("helo world the ct sat, ct on the mat", (checker, box) => {
                 bool finished = false;
                 checker.CheckCompleteFormShowing += (sender, e) => { finished = true; e.Handled = true; };
